@@ -1,0 +1,52 @@
+Partial Class Main
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents dtpDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents tabMenuMain As System.Windows.Forms.TabControl
+    Friend WithEvents tabMenuHome As System.Windows.Forms.TabPage
+    Friend WithEvents tabMenuEval As System.Windows.Forms.TabPage
+    Friend WithEvents tabMenuTools As System.Windows.Forms.TabPage
+    Friend WithEvents tabMenuHelp As System.Windows.Forms.TabPage
+    Friend WithEvents tabTableMain As System.Windows.Forms.TabControl
+    Friend WithEvents tabIncome As System.Windows.Forms.TabPage
+    Friend WithEvents tabExpFix As System.Windows.Forms.TabPage
+    Friend WithEvents tabExpVar As System.Windows.Forms.TabPage
+    Friend WithEvents tabRewPoints As System.Windows.Forms.TabPage
+    Friend WithEvents grpIncome As System.Windows.Forms.GroupBox
+    Friend WithEvents lblIncCurr As System.Windows.Forms.Label
+    Friend WithEvents txtIncAmount As System.Windows.Forms.TextBox
+    Friend WithEvents cmbIncSubCateg As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbIncCategory As System.Windows.Forms.ComboBox
+    Friend WithEvents grpExpenses As System.Windows.Forms.GroupBox
+    Friend WithEvents lblExpCurr As System.Windows.Forms.Label
+    Friend WithEvents txtExpAmount As System.Windows.Forms.TextBox
+    Friend WithEvents cmbExpSubCateg As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbExpCategory As System.Windows.Forms.ComboBox
+    Friend WithEvents rdbExpVar As System.Windows.Forms.RadioButton
+    Friend WithEvents rdbExpFix As System.Windows.Forms.RadioButton
+    Friend WithEvents grpSummary As System.Windows.Forms.GroupBox
+    Friend WithEvents btnAddIncExp As System.Windows.Forms.Button
+    Friend WithEvents btnClose As System.Windows.Forms.Button
+    Friend WithEvents dgvIncome As System.Windows.Forms.DataGridView
+    Friend WithEvents lblTabIncSummary As System.Windows.Forms.Label
+    Friend WithEvents lblTabIncCurr As System.Windows.Forms.Label
+    Friend WithEvents lblTabIncTotal As System.Windows.Forms.Label
+    Friend WithEvents lblTabIncAmount As System.Windows.Forms.Label
+    Friend WithEvents btnIncEdit As System.Windows.Forms.Button
+    Friend WithEvents btnIncDelete As System.Windows.Forms.Button
+    Friend WithEvents lblSumIncCurr As System.Windows.Forms.Label
+    Friend WithEvents lblSumTotalCurr As System.Windows.Forms.Label
+    Friend WithEvents lblSumExpCurr As System.Windows.Forms.Label
+    Friend WithEvents lblSumTotalAmount As System.Windows.Forms.Label
+    Friend WithEvents lblSumExpAmount As System.Windows.Forms.Label
+    Friend WithEvents lblSumIncAmount As System.Windows.Forms.Label
+    Friend WithEvents lblSumProfDescr As System.Windows.Forms.Label
+    Friend WithEvents lblSumTotExpDescr As System.Windows.Forms.Label
+    Friend WithEvents lblSumTotIncDescr As System.Windows.Forms.Label
+    Friend WithEvents dgvExpFix As System.Windows.Forms.DataGridView
+    Friend WithEvents dgvExpVar As System.Windows.Forms.DataGridView
+    Friend WithEvents dgvRewPoints As System.Windows.Forms.DataGridView
+    Friend WithEvents lblTabExpFixSummary As System.Windows.Forms.Label
+    Friend WithEvents lblTabExpVarSummary As System.Windows.Forms.Label
+    Friend WithEvents lblTabExpFixCurr As System.Windows.Forms.Label
+End Class
