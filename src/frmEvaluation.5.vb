@@ -1,6 +1,4 @@
 Imports System.Drawing.Printing
-Imports Haushaltsbuch_70.basDeclarations
-Imports Haushaltsbuch_70.mdlDataInOut.GraphicOptions, Haushaltsbuch_70.mdlDataInOut.StatisticOptions
 
 
 Partial Public Class frmEvaluation
@@ -32,9 +30,9 @@ Partial Public Class frmEvaluation
         Dim GrH As Single
         Dim PenBorder As New Pen(Color.DarkGray)
         Dim TextBrush As New SolidBrush(Color.Black)
-        Dim BrushIncom As New SolidBrush(OvervColumnCol_1)
-        Dim BrushFixE As New SolidBrush(OvervColumnCol_2)
-        Dim BrushVarE As New SolidBrush(OvervColumnCol_3)
+        Dim BrushIncom As New SolidBrush(GraphicOptions.OvervColumnCol_1)
+        Dim BrushFixE As New SolidBrush(GraphicOptions.OvervColumnCol_2)
+        Dim BrushVarE As New SolidBrush(GraphicOptions.OvervColumnCol_3)
         Dim ShadowBrush As New SolidBrush(Color.Gray)
 
         'Maximale Größe der Grafik feststellen
@@ -260,7 +258,7 @@ Partial Public Class frmEvaluation
     ''' same upper bound or nothing is drawn.
     ''' </summary>
     Public Sub Draw_PieChart(ByRef Graphic As Drawing.Graphics, SumExpName As String(), SumExpAmount As Single(), ByRef PicBox As PictureBox, Shadow As Boolean)
-        Dim BrushSumExp As New SolidBrush(ExpDistrColors(0))
+        Dim BrushSumExp As New SolidBrush(GraphicOptions.ExpDistrColors(0))
         Dim GrW As Single 'Grafikenbreite
         Dim GrH As Single 'Grafikenhöhe
         Dim ShadowBrush As New SolidBrush(Color.Gray)
@@ -304,13 +302,13 @@ Partial Public Class frmEvaluation
                         FromAngle = 0.0F
                         Farbe = 0
                         For iLoop = 0 To UBound(SumExpName)
-                            ' Colours repeat when there are more entries than ExpDistrColors.
-                            If Farbe > UBound(ExpDistrColors) Then Farbe = 0
+                            ' Colours repeat when there are more entries than GraphicOptions.ExpDistrColors.
+                            If Farbe > UBound(GraphicOptions.ExpDistrColors) Then Farbe = 0
                             ' The sweep is the entry's share of 360 degrees, and each slice starts
                             ' where the last one ended. Amounts 30 and 10 give slices from 0 to
                             ' 270 and from 270 to 360.
                             ToAngle = FromAngle + SumExpAmount(iLoop) / Summe * 360.0F
-                            BrushSumExp.Color = ExpDistrColors(Farbe)
+                            BrushSumExp.Color = GraphicOptions.ExpDistrColors(Farbe)
                             ' Diameter GrW/2 with the left edge at GrW/4 centres the pie
                             ' horizontally; vertically it is centred in the lowest GrH of the box.
                             Graphic.FillPie(BrushSumExp, GrW / 4, PicBox.Height - GrH + (GrH - GrW / 2) / 2, GrW / 2, GrW / 2, FromAngle, ToAngle - FromAngle)
@@ -325,9 +323,9 @@ Partial Public Class frmEvaluation
         End If
     End Sub
     Public Sub Draw_ColumnChart(ByRef Graphic As Drawing.Graphics, SumExpName As String(), SumExpAmount As Single(), ByRef PicBox As PictureBox, Shadow As Boolean)
-        Dim BrushSumExp As New SolidBrush(ExpDistrColors(0))
+        Dim BrushSumExp As New SolidBrush(GraphicOptions.ExpDistrColors(0))
         Dim ShadowBrush As New SolidBrush(Color.Gray)
-        Dim BackgroundBrush As New SolidBrush(ExpBackgroundCol)
+        Dim BackgroundBrush As New SolidBrush(GraphicOptions.ExpBackgroundCol)
         Dim AmountMax As Single = 0
         Dim GrW As Single, GrH As Single
         Dim CurXSpot As Single, CurYSpot As Single
@@ -371,8 +369,8 @@ Partial Public Class frmEvaluation
 
                 'Balken zeichnen
                 For iLoop = 0 To UBound(SumExpName)
-                    If Farbe > UBound(ExpDistrColors) Then Farbe = 0
-                    BrushSumExp.Color = ExpDistrColors(Farbe)
+                    If Farbe > UBound(GraphicOptions.ExpDistrColors) Then Farbe = 0
+                    BrushSumExp.Color = GraphicOptions.ExpDistrColors(Farbe)
                     'Balkenposition
                     CurXSpot = CSng(0.1 * GrW + 0.5 * ibh + iLoop * 1.5 * ibh)
                     ' Heights scale to AmountMax, so the largest amount reaches 0.8*GrH above the
@@ -380,7 +378,7 @@ Partial Public Class frmEvaluation
                     CurYSpot = CSng(PicBox.Height - GrH * 0.1 - SumExpAmount(iLoop) / AmountMax * GrH * 0.8)
                     If SumExpAmount(iLoop) > -1 Then
                         'Zahlwert einblenden?
-                        If ExpShowValues Then
+                        If GraphicOptions.ExpShowValues Then
                             'Zahl einblenden
                             If Graphic.MeasureString(Format(SumExpAmount(iLoop), "0.00"), AxisFont).Width <= ibh Then
                                 'Hintergrund färben
