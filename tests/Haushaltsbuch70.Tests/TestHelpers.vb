@@ -1,0 +1,85 @@
+' Helpers for driving the program's own forms in a test: a fresh data folder, the main window
+' shown as the program shows it, and answers to the modal dialogs that the code opens.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Module TestHelpers
+
+    ''' <summary>Points HomePath at a new empty folder under the temp folder and returns it.</summary>
+    Function NewHome() As String
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "hb-test-" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
+        HomePath = dir
+        Return dir
+    End Function
+
+    ''' <summary>Lets the form's queued messages run for the given time.</summary>
+    Sub Pump(Optional ms As Integer = 300)
+        Dim until As DateTime = DateTime.Now.AddMilliseconds(ms)
+        Do
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop While DateTime.Now < until
+    End Sub
+
+    ''' <summary>Creates and shows the main window; Load and Shown run as at a start.</summary>
+    Function StartMain() As Main
+        Dim f As New Main
+        f.Show()
+        Pump()
+        Return f
+    End Function
+
+    ''' <summary>
+    ''' Runs action on the first visible form of type T that opens while the code waits in
+    ''' ShowDialog (a timer on this thread fires inside the modal loop).
+    ''' </summary>
+    Sub OnDialog(Of T As Form)(action As Action(Of T))
+        Dim tmr As New Timer With {.Interval = 100}
+        AddHandler tmr.Tick, Sub()
+                                 For Each f As Form In Application.OpenForms
+                                     If TypeOf f Is T AndAlso f.Visible Then
+                                         tmr.Stop()
+                                         action(DirectCast(f, T))
+                                         Exit For
+                                     End If
+                                 Next
+                             End Sub
+        tmr.Start()
+    End Sub
+
+    ''' <summary>Clicks the button with the given text in the next message box, and returns its text.</summary>
+    Function AnswerMsgBox(buttonText As String) As Func(Of String)
+        Dim shown As String = Nothing
+        Dim tmr As New Timer With {.Interval = 100}
+        AddHandler tmr.Tick, Sub()
+                                 For Each f As Form In Application.OpenForms
+                                     If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
+                                         tmr.Stop()
+                                         shown = MessageText(f)
+                                         For Each b As Button In AllControls(f).OfType(Of Button)()
+                                             If b.Text.Replace("&", "") = buttonText Then b.PerformClick() : Exit Sub
+                                         Next
+                                         f.Close()
+                                         Exit Sub
+                                     End If
+                                 Next
+                             End Sub
+        tmr.Start()
+        Return Function() shown
+    End Function
+
+    Private Function MessageText(f As Form) As String
+        Dim fld = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        If fld IsNot Nothing Then Return CStr(fld.GetValue(f))
+        Return f.Text
+    End Function
+
+    Function AllControls(c As Control) As IEnumerable(Of Control)
+        Dim list As New List(Of Control)
+        For Each child As Control In c.Controls
+            list.Add(child)
+            list.AddRange(AllControls(child))
+        Next
+        Return list
+    End Function
+
+End Module

@@ -1,0 +1,16 @@
+#!/usr/bin/env bash
+# Builds the program and its tests, then runs the tests under Mono and Xvfb.
+set -uo pipefail
+cd "$(dirname "$0")/.."
+dotnet build tests/Haushaltsbuch70.Tests/Haushaltsbuch70.Tests.vbproj -v q -nologo || exit 1
+runner=$(ls "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe)
+out=$(mktemp -d)
+MONO_IOMAP=all LANG=en_US.UTF-8 PATH="$PWD/stubs:$PATH" XDG_OPEN_LOG="$out/xdg-open.log" \
+  xvfb-run -a -s "-screen 0 1280x1024x24" \
+  mono "$runner" tests/Haushaltsbuch70.Tests/bin/Debug/net48/Haushaltsbuch70.Tests.dll -parallel none -noshadow -xml "$out/results.xml"
+rc=$?
+total=$(grep -o 'total="[0-9]*"' "$out/results.xml" | head -1 | tr -dc 0-9)
+failed=$(grep -o 'failed="[0-9]*"' "$out/results.xml" | head -1 | tr -dc 0-9)
+errors=$(grep -o 'errors="[0-9]*"' "$out/results.xml" | head -1 | tr -dc 0-9)
+echo "$(( ${total:-0} - ${failed:-0} )) passed, $(( ${failed:-0} + ${errors:-0} )) failed"
+[ "$rc" -eq 0 ] && [ "${total:-0}" -gt 0 ]
