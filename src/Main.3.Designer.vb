@@ -1047,6 +1047,12 @@ Partial Class Main
         Me.tabMenuMain.ResumeLayout(False)
         Me.ResumeLayout(False)
         Me.PerformLayout()
+        'Mono rebuilds the bound columns of a DataGridView when its handle is created. The grids get
+        'their handles here, so the column settings made when the tables are shown stay.
+        Me.dgvIncome.Handle.ToInt64()
+        Me.dgvExpFix.Handle.ToInt64()
+        Me.dgvExpVar.Handle.ToInt64()
+        Me.dgvRewPoints.Handle.ToInt64()
 
     End Sub
 End Class
