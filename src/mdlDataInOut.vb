@@ -671,6 +671,7 @@ Module mdlDataInOut
                     Loop
                 End If
 
+                Streamreader.Close()
             Catch ex As Exception
 
             End Try

@@ -20,6 +20,15 @@ Module TestHelpers
         Loop While DateTime.Now < until
     End Sub
 
+    '''<summary>Clicks a button as a user does: its tab page is brought to the front first.</summary>
+    Sub Click(b As Button)
+        Dim page As TabPage = TryCast(b.Parent, TabPage)
+        If page IsNot Nothing Then DirectCast(page.Parent, TabControl).SelectedTab = page
+        Application.DoEvents()
+        b.PerformClick()
+        Pump(100)
+    End Sub
+
     ''' <summary>Creates and shows the main window; Load and Shown run as at a start.</summary>
     Function StartMain() As Main
         Dim f As New Main
