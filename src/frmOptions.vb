@@ -82,6 +82,7 @@ Public Class frmOptions
         ' leaves nothing selected and TempOptions.Language unchanged.
         cmbGenLanguage.Items.Add("Deutsch")
         cmbGenLanguage.Items.Add("English")
+        cmbGenLanguage.Items.Add("Espanol")
 
         'cmb-Box wird auf Eintrag "Sprache" gestellt, um zu sehen, welche Sprache aktuell eingestellt ist
         cmbGenLanguage.SelectedItem = TempOptions.Language

@@ -1,0 +1,127 @@
+' Jobs of the options window (categories, language, currencies) and the password at start.
+Public Class OptionsTests
+
+    Private Shared Function Names(box As ComboBox) As List(Of String)
+        Return box.Items.Cast(Of Object)().Select(Function(o) CStr(o)).ToList()
+    End Function
+
+    ''' <summary>Opens the options from Main, lets edit change them, then OK and Yes.</summary>
+    Private Shared Sub ChangeOptions(f As Main, edit As Action(Of frmOptions))
+        OnDialog(Of frmOptions)(Sub(d)
+                                    edit(d)
+                                    AnswerMsgBox("Yes")
+                                    Click(d.btnOK)
+                                End Sub)
+        Click(f.btnOptions)
+    End Sub
+
+    <Fact>
+    Sub RenamedCategoryShowsInMainAndAfterANewStart()
+        NewHome()
+        Dim f As Main = StartMain()
+        Dim oldName As String = CStr(f.cmbIncCategory.Items(0))
+        Dim shown As String = Nothing
+        ChangeOptions(f, Sub(d)
+                             d.lstCateg.SelectedIndex = 0
+                             OnDialog(Of frmMiscEditName)(Sub(n)
+                                                              shown = n.txtName.Text
+                                                              n.txtName.Text = "Pension"
+                                                              Click(n.btnOK)
+                                                          End Sub)
+                             Click(d.btnCategEdit)
+                         End Sub)
+        Assert.Equal(oldName, shown)
+        Assert.Contains("Pension", Names(f.cmbIncCategory))
+        Assert.DoesNotContain(oldName, Names(f.cmbIncCategory))
+        f.Close()
+        Pump()
+        f = StartMain()
+        Assert.Contains("Pension", Names(f.cmbIncCategory))
+        f.Close()
+    End Sub
+
+    <Fact>
+    Sub CancelledRenameKeepsTheName()
+        NewHome()
+        Dim f As Main = StartMain()
+        Dim oldName As String = CStr(f.cmbExpCategory.Items(0))
+        ChangeOptions(f, Sub(d)
+                             d.rdbCategExpFix.Checked = True
+                             d.lstCateg.SelectedIndex = 0
+                             OnDialog(Of frmMiscEditName)(Sub(n)
+                                                              n.txtName.Text = "Something else"
+                                                              Click(n.btnCancel)
+                                                          End Sub)
+                             Click(d.btnCategEdit)
+                         End Sub)
+        Assert.Equal(oldName, CStr(f.cmbExpCategory.Items(0)))
+        f.Close()
+    End Sub
+
+    <Fact>
+    Sub LanguageRelabelsMainAndIsKept()
+        NewHome()
+        Dim f As Main = StartMain()
+        ChangeOptions(f, Sub(d) d.cmbGenLanguage.SelectedItem = "Espanol")
+        Assert.Equal("Espanol", MainOptions.Language)
+        Assert.Equal("Categoría...", f.cmbExpCategory.Text)
+        ChangeOptions(f, Sub(d) d.cmbGenLanguage.SelectedItem = "Deutsch")
+        Assert.Equal("Einnahmen", f.tabIncome.Text)
+        Assert.Equal("Auswertung", f.tabMenuEval.Text)
+        f.Close()
+        Pump()
+        f = StartMain()
+        Assert.Equal("Einnahmen", f.tabIncome.Text)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Sub DefaultCurrencyWithFixedRateConvertsTheTotals()
+        NewHome()
+        Dim f As Main = StartMain()
+        f.txtIncAmount.Text = "100"
+        Click(f.btnAddIncExp)
+        Dim before As String = f.lblIncCurr.Text
+        Dim other As String = If(before = "EUR", "USD", "EUR")
+        ChangeOptions(f, Sub(d)
+                             d.cmbCurrCurrencies.SelectedItem = other
+                             d.rdbUseFixExchRate.Checked = True
+                             d.txtCurFixExchRate.Text = Format(0.5, "0.0000")
+                         End Sub)
+        Assert.Equal(other, f.lblIncCurr.Text)
+        Assert.Equal(Format(200, "0.00"), f.lblTabIncAmount.Text)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Sub PasswordIsAskedAtTheNextStart()
+        NewHome()
+        Dim f As Main = StartMain()
+        ChangeOptions(f, Sub(d)
+                             d.chkGenPassWord.Checked = True
+                             d.txtGenPassWord.Text = "geheim"
+                             d.txtGenPassWordConf.Text = "geheim"
+                         End Sub)
+        f.Close()
+        Pump()
+
+        Dim refused As Func(Of String) = Nothing
+        OnDialog(Of frmPassWord)(Sub(p)
+                                     p.txtPassWord.Text = "falsch"
+                                     refused = AnswerMsgBox("OK")
+                                     Click(p.btnOK)
+                                     p.txtPassWord.Text = "geheim"
+                                     Click(p.btnOK)
+                                 End Sub)
+        f = StartMain()
+        Assert.NotNull(refused())
+        Assert.True(f.Visible)
+        f.Close()
+        Pump()
+
+        OnDialog(Of frmPassWord)(Sub(p) Click(p.btnCancel))
+        f = StartMain()
+        Assert.False(f.Visible)
+    End Sub
+
+End Class
