@@ -188,13 +188,13 @@ Partial Public Class Main
             ' A failed browser start is shown in a message box instead of being raised.
             Select Case MainOptions.Language
                 Case "Deutsch"
-                    System.Diagnostics.Process.Start("http://www.vendor-software.example/php/registration/register.php?softw=HB&lan=de")
+                    Open_Link("http://www.vendor-software.example/php/registration/register.php?softw=HB&lan=de")
                 Case "English"
-                    System.Diagnostics.Process.Start("http://www.vendor-software.example/php/registration/register.php?softw=HB&lan=en")
+                    Open_Link("http://www.vendor-software.example/php/registration/register.php?softw=HB&lan=en")
                 Case "Espanol"
-                    System.Diagnostics.Process.Start("http://www.vendor-software.example/php/registration/register.php?softw=HB&lan=en")
+                    Open_Link("http://www.vendor-software.example/php/registration/register.php?softw=HB&lan=en")
                 Case Else
-                    System.Diagnostics.Process.Start("http://www.vendor-software.example/php/registration/register.php?softw=HB&lan=de")
+                    Open_Link("http://www.vendor-software.example/php/registration/register.php?softw=HB&lan=de")
             End Select
 
         Catch ex As Exception
@@ -220,30 +220,30 @@ Partial Public Class Main
                 ' Only German gets index.php. Every other language gets the English page.
                 Select Case MainOptions.Language
                     Case "Deutsch"
-                        System.Diagnostics.Process.Start("http://www.budget-app.example/index.php?os=win&version=DLP")
+                        Open_Link("http://www.budget-app.example/index.php?os=win&version=DLP")
                     Case "English"
-                        System.Diagnostics.Process.Start("http://www.budget-app.example/index_en.php?os=win&version=DLP")
+                        Open_Link("http://www.budget-app.example/index_en.php?os=win&version=DLP")
                     Case Else
-                        System.Diagnostics.Process.Start("http://www.budget-app.example/index_en.php?os=win&version=DLP")
+                        Open_Link("http://www.budget-app.example/index_en.php?os=win&version=DLP")
                 End Select
             Else
                 Select Case MainOptions.Language
                     Case "Deutsch"
-                        System.Diagnostics.Process.Start("http://www.budget-app.example/index.php?os=win&version=DL")
+                        Open_Link("http://www.budget-app.example/index.php?os=win&version=DL")
                     Case "English"
-                        System.Diagnostics.Process.Start("http://www.budget-app.example/index_en.php?os=win&version=DL")
+                        Open_Link("http://www.budget-app.example/index_en.php?os=win&version=DL")
                     Case Else
-                        System.Diagnostics.Process.Start("http://www.budget-app.example/index_en.php?os=win&version=DL")
+                        Open_Link("http://www.budget-app.example/index_en.php?os=win&version=DL")
                 End Select
             End If
         Else
             Select Case MainOptions.Language
                 Case "Deutsch"
-                    System.Diagnostics.Process.Start("http://www.budget-app.example/index.php?os=win&version=" & SoftwareType)
+                    Open_Link("http://www.budget-app.example/index.php?os=win&version=" & SoftwareType)
                 Case "English"
-                    System.Diagnostics.Process.Start("http://www.budget-app.example/index_en.php?os=win&version=" & SoftwareType)
+                    Open_Link("http://www.budget-app.example/index_en.php?os=win&version=" & SoftwareType)
                 Case Else
-                    System.Diagnostics.Process.Start("http://www.budget-app.example/index_en.php?os=win&version=" & SoftwareType)
+                    Open_Link("http://www.budget-app.example/index_en.php?os=win&version=" & SoftwareType)
             End Select
         End If
     End Sub
@@ -262,11 +262,11 @@ Partial Public Class Main
         ' Only German goes to the German contact site. All other languages share the English one.
         Select Case MainOptions.Language
             Case "Deutsch"
-                System.Diagnostics.Process.Start("http://www.vendor-software-de.example/contact.php")
+                Open_Link("http://www.vendor-software-de.example/contact.php")
             Case "English"
-                System.Diagnostics.Process.Start("http://www.vendor-software.example/contact.php")
+                Open_Link("http://www.vendor-software.example/contact.php")
             Case Else
-                System.Diagnostics.Process.Start("http://www.vendor-software.example/contact.php")
+                Open_Link("http://www.vendor-software.example/contact.php")
         End Select
     End Sub
 

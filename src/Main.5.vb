@@ -236,10 +236,10 @@ Partial Public Class Main
                     For idx = 0 To dgvRewPoints.Rows.Count - 1
                         If dgvRewPoints.Rows(idx).Selected = True And CStr(dgvRewPoints(2, idx).Value) <> "" Then
                             Try
-                                ' The link is passed to Process.Start, so it opens with whatever
+                                ' The link is passed to Open_Link, so it opens with whatever
                                 ' the system associates with it. Any failure is shown in a message
                                 ' box instead of stopping the handler.
-                                Process.Start(CStr(dgvRewPoints(2, idx).Value))
+                                Open_Link(CStr(dgvRewPoints(2, idx).Value))
                             Catch ex As Exception
                                 MsgBox(ex.Message, MsgBoxStyle.OkOnly, MsgTitle)
                             End Try

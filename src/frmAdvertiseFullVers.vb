@@ -35,27 +35,27 @@ Public Class frmAdvertiseFullVers
         Select Case MainOptions.Language
             Case "Deutsch"
                 If FunctionName = "Expenses" Then
-                    System.Diagnostics.Process.Start("http://www.budget-book.example/eval_02.php?os=win")
+                    Open_Link("http://www.budget-book.example/eval_02.php?os=win")
                 ElseIf FunctionName = "Development" Then
-                    System.Diagnostics.Process.Start("http://www.budget-book.example/eval_03.php?os=win")
+                    Open_Link("http://www.budget-book.example/eval_03.php?os=win")
                 Else
-                    System.Diagnostics.Process.Start("http://www.budget-book.example/eval_04.php?os=win")
+                    Open_Link("http://www.budget-book.example/eval_04.php?os=win")
                 End If
             Case "English"
                 If FunctionName = "Expenses" Then
-                    System.Diagnostics.Process.Start("http://www.budget-book.example/eval_02_en.php?os=win")
+                    Open_Link("http://www.budget-book.example/eval_02_en.php?os=win")
                 ElseIf FunctionName = "Development" Then
-                    System.Diagnostics.Process.Start("http://www.budget-book.example/eval_03_en.php?os=win")
+                    Open_Link("http://www.budget-book.example/eval_03_en.php?os=win")
                 Else
-                    System.Diagnostics.Process.Start("http://www.budget-book.example/eval_04_en.php?os=win")
+                    Open_Link("http://www.budget-book.example/eval_04_en.php?os=win")
                 End If
             Case Else
                 If FunctionName = "Expenses" Then
-                    System.Diagnostics.Process.Start("http://www.budget-book.example/eval_02_en.php?os=win")
+                    Open_Link("http://www.budget-book.example/eval_02_en.php?os=win")
                 ElseIf FunctionName = "Development" Then
-                    System.Diagnostics.Process.Start("http://www.budget-book.example/eval_03_en.php?os=win")
+                    Open_Link("http://www.budget-book.example/eval_03_en.php?os=win")
                 Else
-                    System.Diagnostics.Process.Start("http://www.budget-book.example/eval_04_en.php?os=win")
+                    Open_Link("http://www.budget-book.example/eval_04_en.php?os=win")
                 End If
         End Select
 

@@ -61,12 +61,12 @@ Partial Public Class frmEvaluation
 
         Select Case MainOptions.Language
             Case "Deutsch"
-                System.Diagnostics.Process.Start("http://www.homebudget.example/eval_01.php?show=&os=win")
+                Open_Link("http://www.homebudget.example/eval_01.php?show=&os=win")
             Case "English"
-                System.Diagnostics.Process.Start("http://www.homebudget.example/eval_01_en.php?show=&os=win")
+                Open_Link("http://www.homebudget.example/eval_01_en.php?show=&os=win")
             ' Any language other than German opens the English help page.
             Case Else
-                System.Diagnostics.Process.Start("http://www.homebudget.example/eval_01_en.php?show=&os=win")
+                Open_Link("http://www.homebudget.example/eval_01_en.php?show=&os=win")
         End Select
 
     End Sub
@@ -75,12 +75,12 @@ Partial Public Class frmEvaluation
 
         Select Case MainOptions.Language
             Case "Deutsch"
-                System.Diagnostics.Process.Start("http://www.vendor.example/contact.php")
+                Open_Link("http://www.vendor.example/contact.php")
             Case "English"
-                System.Diagnostics.Process.Start("http://www.vendor-en.example/contact.php")
+                Open_Link("http://www.vendor-en.example/contact.php")
             ' Any language other than German opens the English contact page.
             Case Else
-                System.Diagnostics.Process.Start("http://www.vendor-en.example/contact.php")
+                Open_Link("http://www.vendor-en.example/contact.php")
         End Select
 
     End Sub

@@ -13,12 +13,12 @@ Public Class frmFullVersion
         Try
             Select Case MainOptions.Language
                 Case "Deutsch"
-                    Process.Start(LinkToDocumentationMainPath & "fullvers.php?version=DL")
+                    Open_Link(LinkToDocumentationMainPath & "fullvers.php?version=DL")
                 Case "English"
-                    Process.Start(LinkToDocumentationMainPath & "fullvers_en.php?version=DL")
+                    Open_Link(LinkToDocumentationMainPath & "fullvers_en.php?version=DL")
                 Case Else
                     ' Sprache ist nicht Deutsch --> also Standardsprache verwenden
-                    Process.Start(LinkToDocumentationMainPath & "fullvers_en.php?version=DL")
+                    Open_Link(LinkToDocumentationMainPath & "fullvers_en.php?version=DL")
             End Select
         Catch ex As Exception
             '' Fehler Meldung ausgeben

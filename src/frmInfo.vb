@@ -10,9 +10,9 @@ Public Class frmInfo
     ''' </summary>
     Private Sub lblLink_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lblLink.LinkClicked
         If MainOptions.Language = "Deutsch" Then
-            Process.Start("http://de.talmera-software.example")
+            Open_Link("http://de.talmera-software.example")
         Else
-            Process.Start("http://www.talmera-software.example")
+            Open_Link("http://www.talmera-software.example")
         End If
     End Sub
 

@@ -55,7 +55,7 @@ Module mdlMiscFunct
     End Sub
 
     ''' <summary>
-    ''' Returns the text after the last backslash. Example: for "C:\a\b.txt" (10 characters) the
+    ''' Returns the text after the last backslash or slash. Example: for "C:\a\b.txt" (10 characters) the
     ''' loop counts back from position 9 to the backslash at 5. That gives 5, so Right returns
     ''' "b.txt". Text with no backslash comes back whole, and an empty path gives Nothing.
     ''' </summary>
@@ -72,6 +72,8 @@ Module mdlMiscFunct
 
         'Check if Filepath is not empty
         If FilePath <> "" Then
+            ' A slash separates folders as well (paths from the file dialogs under Mono).
+            FilePath = Replace(FilePath, "/", "\")
 
             If InStr(FilePath, "\") = 0 Then
                 'The string which should be split has no backslashes, i.e., only contains the file name.
@@ -1695,5 +1697,17 @@ Module mdlMiscFunct
         'Return string
         Shorten_String = ShortStr
     End Function
+
+    ''' <summary>
+    ''' Opens a web page or link with the system's browser. Mono 6.8 does not hand a URL from
+    ''' Process.Start on to the desktop's opener, so there xdg-open is started with the URL.
+    ''' </summary>
+    Public Sub Open_Link(ByVal Link As String)
+        Try
+            Process.Start(Link)
+        Catch ex As System.ComponentModel.Win32Exception When Environment.OSVersion.Platform = PlatformID.Unix
+            Process.Start("xdg-open", Chr(34) & Link & Chr(34))
+        End Try
+    End Sub
 
 End Module

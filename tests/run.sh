@@ -7,7 +7,7 @@ runner=$(ls "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.
 out=$(mktemp -d)
 MONO_IOMAP=all LANG=en_US.UTF-8 PATH="$PWD/stubs:$PATH" XDG_OPEN_LOG="$out/xdg-open.log" \
   xvfb-run -a -s "-screen 0 1280x1024x24" \
-  mono "$runner" tests/Haushaltsbuch70.Tests/bin/Debug/net48/Haushaltsbuch70.Tests.dll -parallel none -noshadow -xml "$out/results.xml"
+  mono "$runner" tests/Haushaltsbuch70.Tests/bin/Debug/net48/Haushaltsbuch70.Tests.dll -parallel none -noshadow -noappdomain -xml "$out/results.xml"
 rc=$?
 total=$(grep -o 'total="[0-9]*"' "$out/results.xml" | head -1 | tr -dc 0-9)
 failed=$(grep -o 'failed="[0-9]*"' "$out/results.xml" | head -1 | tr -dc 0-9)

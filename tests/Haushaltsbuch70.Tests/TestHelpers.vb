@@ -4,8 +4,15 @@
 
 Module TestHelpers
 
+    '''<summary>Timers of answers still waiting for their dialog; a new test stops them.</summary>
+    Private ReadOnly Waiting As New List(Of Timer)
+
     ''' <summary>Points HomePath at a new empty folder under the temp folder and returns it.</summary>
     Function NewHome() As String
+        For Each t As Timer In Waiting
+            t.Stop()
+        Next
+        Waiting.Clear()
         Dim dir As String = Path.Combine(Path.GetTempPath(), "hb-test-" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
         HomePath = dir
         Return dir
@@ -43,6 +50,7 @@ Module TestHelpers
     ''' </summary>
     Sub OnDialog(Of T As Form)(action As Action(Of T))
         Dim tmr As New Timer With {.Interval = 100}
+        Waiting.Add(tmr)
         AddHandler tmr.Tick, Sub()
                                  For Each f As Form In Application.OpenForms
                                      If TypeOf f Is T AndAlso f.Visible Then
@@ -59,6 +67,7 @@ Module TestHelpers
     Function AnswerMsgBox(buttonText As String) As Func(Of String)
         Dim shown As String = Nothing
         Dim tmr As New Timer With {.Interval = 100}
+        Waiting.Add(tmr)
         AddHandler tmr.Tick, Sub()
                                  For Each f As Form In Application.OpenForms
                                      If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
@@ -89,6 +98,58 @@ Module TestHelpers
             list.AddRange(AllControls(child))
         Next
         Return list
+    End Function
+
+
+    ''' <summary>
+    ''' Answers the next file or folder dialog (Mono shows it as a form) with the given path and OK.
+    ''' </summary>
+    Sub AnswerPathDialog(dlg As CommonDialog, pathToGive As String)
+        Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim tmr As New Timer With {.Interval = 100}
+        Waiting.Add(tmr)
+        AddHandler tmr.Tick, Sub()
+                                 For Each f As Form In Application.OpenForms
+                                     If f.GetType().Name = "DialogForm" AndAlso f.Visible Then
+                                         tmr.Stop()
+                                         If TypeOf dlg Is FolderBrowserDialog Then
+                                             DirectCast(dlg, FolderBrowserDialog).SelectedPath = pathToGive
+                                             DirectCast(GetType(FolderBrowserDialog).GetField("okButton", flags).GetValue(dlg), Button).PerformClick()
+                                         Else
+                                             DirectCast(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dlg), ComboBox).Text = pathToGive
+                                             DirectCast(GetType(FileDialog).GetField("openSaveButton", flags).GetValue(dlg), Button).PerformClick()
+                                         End If
+                                         Exit Sub
+                                     End If
+                                 Next
+                             End Sub
+        tmr.Start()
+    End Sub
+
+    '''<summary>The URLs that the browser stand-in (stubs/xdg-open) was given since the log was last cleared.</summary>
+    Function OpenedUrls(Optional waitFor As Integer = 1) As String()
+        Dim log As String = If(Environment.GetEnvironmentVariable("XDG_OPEN_LOG"), "/tmp/xdg-open.log")
+        Dim until As DateTime = DateTime.Now.AddSeconds(10)
+        Do
+            Pump(100)
+            If File.Exists(log) AndAlso File.ReadAllLines(log).Length >= waitFor Then Exit Do
+        Loop While DateTime.Now < until
+        Return If(File.Exists(log), File.ReadAllLines(log), New String() {})
+    End Function
+
+    Sub ClearOpenedUrls()
+        Dim log As String = If(Environment.GetEnvironmentVariable("XDG_OPEN_LOG"), "/tmp/xdg-open.log")
+        If File.Exists(log) Then File.Delete(log)
+    End Sub
+
+    '''<summary>Calls a form's private event handler, as a key press or link click would.</summary>
+    Sub Raise(target As Object, handler As String, ParamArray args() As Object)
+        target.GetType().GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, args)
+    End Sub
+
+    '''<summary>The first open form of type T.</summary>
+    Function OpenForm(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T)().FirstOrDefault()
     End Function
 
 End Module
