@@ -223,6 +223,8 @@ Module mdlCalculation
                     'Prüfen, ob Kategorie schon vorhanden ist
                     For m = 0 To UBound(Summe_Name)
                         If Kategorie = Summe_Name(m) Then
+                            ' An empty category equals the unset first slot (Nothing), so the name is stored too.
+                            Summe_Name(m) = Kategorie
                             'Summe_Betrag = Summe_Betrag + Betrag aus Tabelle
                             If CurrFact = 0 Then 'Betrag nicht umrechenbar
                                 ' -1 is sticky: once a category holds an unconvertible amount, it

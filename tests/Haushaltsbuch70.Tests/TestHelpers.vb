@@ -102,9 +102,9 @@ Module TestHelpers
 
 
     ''' <summary>
-    ''' Answers the next file or folder dialog (Mono shows it as a form) with the given path and OK.
+    ''' Answers the next file, folder or print dialog (Mono shows it as a form) with OK, giving the path.
     ''' </summary>
-    Sub AnswerPathDialog(dlg As CommonDialog, pathToGive As String)
+    Sub AnswerCommonDialog(dlg As CommonDialog, Optional pathToGive As String = Nothing)
         Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
         Dim tmr As New Timer With {.Interval = 100}
         Waiting.Add(tmr)
@@ -112,7 +112,9 @@ Module TestHelpers
                                  For Each f As Form In Application.OpenForms
                                      If f.GetType().Name = "DialogForm" AndAlso f.Visible Then
                                          tmr.Stop()
-                                         If TypeOf dlg Is FolderBrowserDialog Then
+                                         If TypeOf dlg Is PrintDialog Then
+                                             DirectCast(GetType(PrintDialog).GetField("accept_button", flags).GetValue(dlg), Button).PerformClick()
+                                         ElseIf TypeOf dlg Is FolderBrowserDialog Then
                                              DirectCast(dlg, FolderBrowserDialog).SelectedPath = pathToGive
                                              DirectCast(GetType(FolderBrowserDialog).GetField("okButton", flags).GetValue(dlg), Button).PerformClick()
                                          Else

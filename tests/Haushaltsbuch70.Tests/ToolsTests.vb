@@ -12,7 +12,7 @@ Public Class ToolsTests
                                    d.rdbExport.Checked = True
                                    d.cmbData.SelectedIndex = 0
                                    d.cmbFormat.SelectedIndex = format
-                                   AnswerPathDialog(d.sfdExport, target)
+                                   AnswerCommonDialog(d.sfdExport, target)
                                    AnswerMsgBox("OK")
                                    Click(d.btnNext)
                                End Sub)
@@ -53,7 +53,7 @@ Public Class ToolsTests
         Dim hbb As String = home & "Backup" & Path.DirectorySeparatorChar & "Backup_test.hbb"
         OnDialog(Of frmExport)(Sub(d)
                                    d.rdbBackup.Checked = True
-                                   AnswerPathDialog(d.sfdExport, hbb)
+                                   AnswerCommonDialog(d.sfdExport, hbb)
                                    AnswerMsgBox("OK")
                                    Click(d.btnNext)
                                End Sub)
@@ -92,7 +92,7 @@ Public Class ToolsTests
         Dim found As Func(Of String) = Nothing
         OnDialog(Of frmImport)(Sub(d)
                                    d.rdbCarryOver.Checked = True
-                                   AnswerPathDialog(d.fbdImport, old)
+                                   AnswerCommonDialog(d.fbdImport, old)
                                    found = AnswerMsgBox("Yes")
                                    Click(d.btnImport)
                                End Sub)
