@@ -8,9 +8,10 @@ out=$(mktemp -d)
 MONO_IOMAP=all LANG=en_US.UTF-8 PATH="$PWD/stubs:$PATH" XDG_OPEN_LOG="$out/xdg-open.log" \
   xvfb-run -a -s "-screen 0 1280x1024x24" \
   mono "$runner" tests/Haushaltsbuch70.Tests/bin/Debug/net48/Haushaltsbuch70.Tests.dll -parallel none -noshadow -noappdomain -xml "$out/results.xml"
-rc=$?
+# Mono may crash in finalizers of forms left for the garbage collector after the runner has
+# written its results, so the results file decides.
 total=$(grep -o 'total="[0-9]*"' "$out/results.xml" | head -1 | tr -dc 0-9)
 failed=$(grep -o 'failed="[0-9]*"' "$out/results.xml" | head -1 | tr -dc 0-9)
 errors=$(grep -o 'errors="[0-9]*"' "$out/results.xml" | head -1 | tr -dc 0-9)
 echo "$(( ${total:-0} - ${failed:-0} )) passed, $(( ${failed:-0} + ${errors:-0} )) failed"
-[ "$rc" -eq 0 ] && [ "${total:-0}" -gt 0 ]
+[ -f "$out/results.xml" ] && [ "${total:-0}" -gt 0 ] && [ "${failed:-0}" -eq 0 ] && [ "${errors:-0}" -eq 0 ]

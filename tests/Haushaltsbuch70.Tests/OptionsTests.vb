@@ -124,4 +124,67 @@ Public Class OptionsTests
         Assert.False(f.Visible)
     End Sub
 
+
+    <Fact>
+    Sub CategoriesAreAddedMovedAndDeleted()
+        NewHome()
+        Dim f As Main = StartMain()
+        Dim first As String = CStr(f.cmbExpCategory.Items(0))
+        Dim count As Integer = f.cmbExpCategory.Items.Count
+        ChangeOptions(f, Sub(d)
+                             d.rdbCategExpFix.Checked = True
+                             d.txtCategNew.Text = "Garden"
+                             Click(d.btnCategAdd)
+                             d.lstCateg.SelectedIndex = d.lstCateg.Items.IndexOf("Garden")
+                             Click(d.btnCategUp)
+                             d.lstCateg.SelectedIndex = 0
+                             AnswerMsgBox("Yes")
+                             Click(d.btnCategDelete)
+                         End Sub)
+        Dim shown As List(Of String) = Names(f.cmbExpCategory)
+        Assert.Equal(count, shown.Count)
+        Assert.DoesNotContain(first, shown)
+        Assert.Equal(count - 2, shown.IndexOf("Garden"))
+        f.Close()
+    End Sub
+
+    <Fact>
+    Sub CarryOverItemIsEditedAndDeletedInTheManageWindow()
+        NewHome()
+        Dim f As Main = StartMain()
+        ChangeOptions(f, Sub(d) d.chkGenCarryOverInc.Checked = True)
+        For Each value As String In {"500", "20"}
+            f.txtIncAmount.Text = value
+            Click(f.btnAddIncExp)
+        Next
+        Assert.Equal(2, TableCarryOverIncome.Rows.Count)
+        Dim shownInterval As String = Nothing
+        OnDialog(Of frmOptions)(Sub(d)
+                                    OnDialog(Of frmCarryOverManage)(Sub(m)
+                                                                        m.dgvIncome.ClearSelection()
+                                                                        m.dgvIncome.Rows(0).Selected = True
+                                                                        OnDialog(Of frmCarryOverEdit)(Sub(ed)
+                                                                                                          shownInterval = CStr(ed.cmbInterval.SelectedItem)
+                                                                                                          ed.cmbInterval.SelectedIndex = 6
+                                                                                                          ed.nudInterval.Value = 10
+                                                                                                          ed.cmbEvery.SelectedIndex = 0
+                                                                                                          Click(ed.btnOK)
+                                                                                                      End Sub)
+                                                                        Click(m.btnEditIncome)
+                                                                        m.dgvIncome.ClearSelection()
+                                                                        m.dgvIncome.Rows(1).Selected = True
+                                                                        AnswerMsgBox("Yes")
+                                                                        Click(m.btnDelIncome)
+                                                                        Click(m.btnOK)
+                                                                    End Sub)
+                                    Click(d.btnGenManageCarryOver)
+                                    Click(d.btnCancel)
+                                End Sub)
+        Click(f.btnOptions)
+        Assert.Equal(TranslateIntervalCarryOver("1_m"), shownInterval)
+        Assert.Equal(1, TableCarryOverIncome.Rows.Count)
+        Assert.Equal("10_d", CStr(TableCarryOverIncome.Rows(0)(5)))
+        f.Close()
+    End Sub
+
 End Class

@@ -29,8 +29,11 @@ Module TestHelpers
 
     '''<summary>Clicks a button as a user does: its tab page is brought to the front first.</summary>
     Sub Click(b As Button)
-        Dim page As TabPage = TryCast(b.Parent, TabPage)
-        If page IsNot Nothing Then DirectCast(page.Parent, TabControl).SelectedTab = page
+        Dim c As Control = b.Parent
+        Do While c IsNot Nothing
+            If TypeOf c Is TabPage Then DirectCast(c.Parent, TabControl).SelectedTab = DirectCast(c, TabPage)
+            c = c.Parent
+        Loop
         Application.DoEvents()
         b.PerformClick()
         Pump(100)
