@@ -226,9 +226,29 @@ Public Class MainTests
         GetType(Main).GetMethod("txtRewBalance_KeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
             .Invoke(f, {f.txtRewBalance, New KeyPressEventArgs(ChrW(13))})
         Assert.Equal(2500.0F, CSng(TableRewPoints.Rows(0)(2)))
+        ClearOpenedUrls()
+        Dim cell As Rectangle = f.dgvRewPoints.GetCellDisplayRectangle(2, 0, False)
+        Raise(f, "dgvRewPoints_MouseDown", f.dgvRewPoints, New MouseEventArgs(MouseButtons.Left, 1, cell.X + 5, cell.Y + 5, 0))
+        Assert.Equal("http://miles.example/account", OpenedUrls().LastOrDefault())
         Click(f.btnSave)
         Assert.Contains("Airline;", File.ReadAllText(home & "HBDaten/RewardPoints.csv"))
         Assert.Contains(";2500;", File.ReadAllText(home & "HBDaten/RewardPoints.csv"))
+        f.Close()
+    End Sub
+
+    <Fact>
+    Sub SortOrderOfATableIsKeptAfterANewStart()
+        NewHome()
+        Dim f As Main = StartMain()
+        AddEntry(f, "Income", "10")
+        f.dgvIncome.Sort(f.dgvIncome.Columns(4), ComponentModel.ListSortDirection.Descending)
+        AddEntry(f, "Income", "30")
+        Assert.Equal(30.0F, CSng(f.dgvIncome.Rows(0).Cells(4).Value))
+        f.Close()
+        Pump()
+        f = StartMain()
+        Assert.Equal(4, f.dgvIncome.SortedColumn.Index)
+        Assert.Equal(SortOrder.Descending, f.dgvIncome.SortOrder)
         f.Close()
     End Sub
 
