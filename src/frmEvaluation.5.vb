@@ -302,7 +302,7 @@ Partial Public Class frmEvaluation
                         FromAngle = 0.0F
                         Farbe = 0
                         For iLoop = 0 To UBound(SumExpName)
-                            ' Colours repeat when there are more entries than GraphicOptions.ExpDistrColors.
+                            ' Colours repeat when there are more entries than ExpDistrColors.
                             If Farbe > UBound(GraphicOptions.ExpDistrColors) Then Farbe = 0
                             ' The sweep is the entry's share of 360 degrees, and each slice starts
                             ' where the last one ended. Amounts 30 and 10 give slices from 0 to
