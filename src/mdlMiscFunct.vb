@@ -55,8 +55,8 @@ Module mdlMiscFunct
     End Sub
 
     ''' <summary>
-    ''' Returns the text after the last backslash or slash. Example: for "C:\a\b.txt" (10 characters) the
-    ''' loop counts back from position 9 to the backslash at 5. That gives 5, so Right returns
+    ''' Returns the text after the last backslash or slash. Example: for "C:\a\b.txt" (10 characters)
+    ''' the loop counts back from position 9 to the backslash at 5. That gives 5, so Right returns
     ''' "b.txt". Text with no backslash comes back whole, and an empty path gives Nothing.
     ''' </summary>
     Public Function GetFileNameFromPath(ByVal FilePath As String) As String
