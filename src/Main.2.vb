@@ -202,24 +202,24 @@ Partial Public Class Main
         Show_Table_RewardPoints()
 
         ' ---------------------------------------------------------------
+        ' read in CarryOverable Income and Expenses --------------------
+        ' ---------------------------------------------------------------
+        Read_CarryOverIncExpFix(TableCarryOverIncome, HomePath & "CarryOverInc.hb")
+        ' Read before the password check, whose Close writes back every file at once, and before
+        ' Main_Shown uses these tables to work out the carry-over items.
+        Read_CarryOverIncExpFix(TableCarryOverExpFix, HomePath & "CarryOverExpFix.hb")
+
+        ' ---------------------------------------------------------------
         ' check password -----------------------------------------------
         ' ---------------------------------------------------------------
         ' only executed if Password is active
         ' ---------------------------------------------------------------
         If MainOptions.PasswordActive Then
             FormPass.ShowDialog()
-            ' Close does not leave this method: the carry-over files below are still read, and the
-            ' full-version and focus steps still run, after a failed password check.
+            ' Close does not leave this method: the full-version and focus steps still run after
+            ' a failed password check.
             If Not FormPass.CheckPassed Then Me.Close()
         End If
-
-        ' ---------------------------------------------------------------
-        ' read in CarryOverable Income and Expenses --------------------
-        ' ---------------------------------------------------------------
-        Read_CarryOverIncExpFix(TableCarryOverIncome, HomePath & "CarryOverInc.hb")
-        ' Read after the password check, and before Main_Shown uses these tables to work out the
-        ' carry-over items.
-        Read_CarryOverIncExpFix(TableCarryOverExpFix, HomePath & "CarryOverExpFix.hb")
 
         ' ---------------------------------------------------------------
         ' set the full version ----------------------------------------

@@ -223,6 +223,8 @@ Partial Public Class Main
         Dim dgvHeight As Single = 0
         Dim idx As Integer = 0
 
+        ' Mono's grid does not show a header cell's menu itself.
+        If e.Button = MouseButtons.Right And dgvRewPoints.HitTest(e.X, e.Y).Type = DataGridViewHitTestType.ColumnHeader Then cmnContextHeader.Show(dgvRewPoints, e.Location)
         If dgvRewPoints.Rows.Count > 0 Then
             If e.Button = MouseButtons.Left Then
                 For idx = 0 To dgvRewPoints.Rows.Count - 1
@@ -255,18 +257,21 @@ Partial Public Class Main
         ' button.
         If e.Button = MouseButtons.Right Then
             Call GridView_RightClick(dgvIncome, e)
+            If dgvIncome.HitTest(e.X, e.Y).Type = DataGridViewHitTestType.ColumnHeader Then cmnContextHeader.Show(dgvIncome, e.Location)
         End If
     End Sub
 
     Private Sub dgvExpFix_MouseDown(sender As Object, e As MouseEventArgs) Handles dgvExpFix.MouseDown
         If e.Button = MouseButtons.Right Then
             Call GridView_RightClick(dgvExpFix, e)
+            If dgvExpFix.HitTest(e.X, e.Y).Type = DataGridViewHitTestType.ColumnHeader Then cmnContextHeader.Show(dgvExpFix, e.Location)
         End If
     End Sub
 
     Private Sub dgvExpVar_MouseDown(sender As Object, e As MouseEventArgs) Handles dgvExpVar.MouseDown
         If e.Button = MouseButtons.Right Then
             Call GridView_RightClick(dgvExpVar, e)
+            If dgvExpVar.HitTest(e.X, e.Y).Type = DataGridViewHitTestType.ColumnHeader Then cmnContextHeader.Show(dgvExpVar, e.Location)
         End If
     End Sub
 

@@ -135,6 +135,8 @@ Partial Public Class Main
                 TableRewPointsView.Columns.Add("Punktestand")             '1
                 TableRewPointsView.Columns.Add("Link")                    '2
         End Select
+        ' Typed before the rows are added, so the balance sorts as a number (as in the options).
+        TableRewPointsView.Columns(1).DataType = GetType(Single)
 
         If Not IsNothing(TableRewPoints) Then
             If TableRewPoints.Rows.Count > 0 Then

@@ -261,6 +261,7 @@ Public Class frmExport
                             FileName = "VariableExpenses_" & Format(StartDate, "yyyyMMdd") & "-" & Format(EndDate, "yyyyMMdd")
                     End Select
                 ElseIf cmbData.SelectedIndex = 3 Then
+                    DataTable = TableRewPoints
                     Select Case MainOptions.Language
                         Case "Deutsch"
                             FileName = "Punktekonten"
@@ -271,8 +272,8 @@ Public Class frmExport
                     End Select
                 End If
 
-                ' Only the rows copied into DataTable for the chosen period count here. With none,
-                ' no save dialog is shown and the form stays open.
+                ' Only the rows copied into DataTable for the chosen period (for reward points: all
+                ' accounts) count here. With none, no save dialog is shown and the form stays open.
                 If DataTable.Rows.Count > 0 Then
 
                     ' If setting the stored export path throws, the dialog opens in My Documents.

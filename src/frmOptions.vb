@@ -276,6 +276,8 @@ Public Class frmOptions
             If M_Result = MsgBoxResult.Yes Then 'Ja Antwort speichern
                 ' sichern der Einstellungen
                 Call Swap_Options(MainOptions, TempOptions)
+                ' The conversions read the rate from Currencies, so a fixed rate is stored there too.
+                If cmbCurrCurrencies.SelectedIndex > -1 Then Currencies(cmbCurrCurrencies.SelectedIndex).Factor = MainOptions.DefCurr.Factor
 
 
                 'Kategorien und Unterkategorien speichern

@@ -687,7 +687,7 @@ Module mdlDataInOut
                 reader.MoveToContent()
 
                 Dim xml As XNode = XNode.ReadFrom(reader)
-                Dim XMLLines() As String = Split(xml.ToString, Chr(13))
+                Dim XMLLines() As String = Split(xml.ToString, Chr(10))
                 Dim CI As Integer = -1
                 Dim RI As Integer = -1
                 Dim GP As Integer = -1

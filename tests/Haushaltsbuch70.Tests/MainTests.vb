@@ -253,12 +253,37 @@ Public Class MainTests
     End Sub
 
     <Fact>
+    Sub RewardPointBalancesSortAsNumbers()
+        Dim home As String = NewHome()
+        Directory.CreateDirectory(home & "HBDaten")
+        File.WriteAllText(home & "HBDaten/RewardPoints.csv", "Name;Date;Balance;Link;Notes" & vbCrLf &
+                          "Miles;" & Today.ToShortDateString() & ";12500;;" & vbCrLf & "PaybackPlus;" & Today.ToShortDateString() & ";300;;" & vbCrLf)
+        Dim f As Main = StartMain()
+        f.tabTableMain.SelectedTab = f.tabRewPoints
+        f.dgvRewPoints.Sort(f.dgvRewPoints.Columns(1), ComponentModel.ListSortDirection.Descending)
+        Assert.Equal("Miles", f.dgvRewPoints.Rows(0).Cells(0).Value)
+        f.dgvRewPoints.Sort(f.dgvRewPoints.Columns(1), ComponentModel.ListSortDirection.Ascending)
+        Assert.Equal("PaybackPlus", f.dgvRewPoints.Rows(0).Cells(0).Value)
+        f.Close()
+        Pump()
+        f = StartMain()
+        Assert.Equal("PaybackPlus", f.dgvRewPoints.Rows(0).Cells(0).Value)
+        f.Close()
+    End Sub
+
+    <Fact>
     Sub ResetColumnWidthSetsTheDefaultsOfTheShownTable()
         NewHome()
         Dim f As Main = StartMain()
         f.tabTableMain.SelectedTab = f.tabIncome
         f.dgvIncome.Columns(1).Width = 20
         MainOptions.ColWidthInc_Categ = 20 / f.dgvIncome.Width
+        ' a right click on a column header opens the header menu
+        Dim header As Rectangle = f.dgvIncome.GetCellDisplayRectangle(2, -1, False)
+        GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
+            .Invoke(f.dgvIncome, {New MouseEventArgs(MouseButtons.Right, 1, header.X + 5, header.Y + 5, 0)})
+        Pump()
+        Assert.True(f.cmnContextHeader.Visible)
         f.cmnResetColWidth.PerformClick()
         Assert.Equal(DefWidthColCateg, MainOptions.ColWidthInc_Categ)
         Assert.Equal(CInt(DefWidthColCateg * f.dgvIncome.Width), f.dgvIncome.Columns(1).Width)

@@ -79,18 +79,53 @@ Public Class OptionsTests
     Sub DefaultCurrencyWithFixedRateConvertsTheTotals()
         NewHome()
         Dim f As Main = StartMain()
-        f.txtIncAmount.Text = "100"
+        f.txtIncAmount.Text = "1000"
+        Click(f.btnAddIncExp)
+        f.rdbExpFix.Checked = True
+        f.txtExpAmount.Text = "400"
         Click(f.btnAddIncExp)
         Dim before As String = f.lblIncCurr.Text
         Dim other As String = If(before = "EUR", "USD", "EUR")
         ChangeOptions(f, Sub(d)
                              d.cmbCurrCurrencies.SelectedItem = other
                              d.rdbUseFixExchRate.Checked = True
-                             d.txtCurFixExchRate.Text = Format(0.5, "0.0000")
+                             d.txtCurFixExchRate.Text = Format(2, "0.0000")
                          End Sub)
         Assert.Equal(other, f.lblIncCurr.Text)
-        Assert.Equal(Format(200, "0.00"), f.lblTabIncAmount.Text)
+        Assert.Equal(Format(500, "0.00"), f.lblSumIncAmount.Text)
+        ' an amount entered in the new currency counts at face value
+        f.txtIncAmount.Text = "100"
+        Click(f.btnAddIncExp)
+        Assert.Equal(Format(600, "0.00"), f.lblSumIncAmount.Text)
+        Assert.Equal(Format(200, "0.00"), f.lblSumExpAmount.Text)
+        Assert.Equal(Format(400, "0.00"), f.lblSumTotalAmount.Text)
         f.Close()
+    End Sub
+
+    <Fact>
+    Sub CurrentExchangeRateIsTakenFromTheFeedAtStart()
+        ' tests/run.sh starts stubs/eurofxref-feed.py on this file and points http_proxy at it
+        Dim rates As String = Environment.GetEnvironmentVariable("EUROFXREF_RATES")
+        NewHome()
+        Dim f As Main = StartMain()
+        Assert.Equal("USD", f.lblIncCurr.Text)
+        f.txtIncAmount.Text = "120"
+        Click(f.btnAddIncExp)
+        ChangeOptions(f, Sub(d)
+                             d.cmbCurrCurrencies.SelectedItem = "EUR"
+                             d.rdbUseCurrExchRate.Checked = True
+                         End Sub)
+        f.Close()
+        Pump()
+        ' the feed gives the dollars for one euro
+        For Each rate As String In {"1.2", "1.5"}
+            File.WriteAllText(rates, "USD " & rate & vbLf)
+            f = StartMain()
+            Assert.Equal("EUR", f.lblIncCurr.Text)
+            Assert.Equal(Format(120 / Val(rate), "0.00"), f.lblSumIncAmount.Text)
+            f.Close()
+            Pump()
+        Next
     End Sub
 
     <Fact>
@@ -122,6 +157,31 @@ Public Class OptionsTests
         OnDialog(Of frmPassWord)(Sub(p) Click(p.btnCancel))
         f = StartMain()
         Assert.False(f.Visible)
+    End Sub
+
+    <Fact>
+    Sub CancelledPasswordKeepsTheCarryOverItems()
+        Dim home As String = NewHome()
+        Dim f As Main = StartMain()
+        ChangeOptions(f, Sub(d)
+                             d.chkGenCarryOverInc.Checked = True
+                             d.chkGenPassWord.Checked = True
+                             d.txtGenPassWord.Text = "sesam42"
+                             d.txtGenPassWordConf.Text = "sesam42"
+                         End Sub)
+        f.txtIncAmount.Text = "777"
+        Click(f.btnAddIncExp)
+        f.Close()
+        Pump()
+        Dim kept As String = File.ReadAllText(home & "CarryOverInc.hb")
+        Assert.Contains("777", kept)
+
+        ' a new start begins with the empty table of a new process
+        TableCarryOverIncome = New DataTable("CarryOverIncome")
+        OnDialog(Of frmPassWord)(Sub(p) Click(p.btnCancel))
+        f = StartMain()
+        Assert.False(f.Visible)
+        Assert.Equal(kept, File.ReadAllText(home & "CarryOverInc.hb"))
     End Sub
 
 

@@ -7,14 +7,15 @@ Public Class ToolsTests
         Return d
     End Function
 
-    Private Shared Sub Export(f As Main, format As Integer, target As String)
+    Private Shared Sub Export(f As Main, format As Integer, target As String, Optional data As Integer = 0)
         OnDialog(Of frmExport)(Sub(d)
                                    d.rdbExport.Checked = True
-                                   d.cmbData.SelectedIndex = 0
+                                   d.cmbData.SelectedIndex = data
                                    d.cmbFormat.SelectedIndex = format
                                    AnswerCommonDialog(d.sfdExport, target)
                                    AnswerMsgBox("OK")
                                    Click(d.btnNext)
+                                   If d.Visible Then d.Close()
                                End Sub)
         Click(f.btnExport)
     End Sub
@@ -41,6 +42,18 @@ Public Class ToolsTests
         Dim html As String = Path.Combine(dir, "out.html")
         Export(f, 4, html)
         Assert.Contains("<td>" & category & "</td>", File.ReadAllText(html).Replace(" ", ""))
+        f.Close()
+    End Sub
+
+    <Fact>
+    Sub RewardPointAccountsAreExported()
+        NewHome()
+        Dim f As Main = StartMain()
+        TableRewPoints.Rows.Add("AirMiles", Today, 4200, "", "")
+        Dim target As String = Path.Combine(TempDir(), "points.csv")
+        Export(f, 0, target, 3)
+        Assert.Contains("AirMiles;", File.ReadAllText(target))
+        Assert.Contains(";4200;", File.ReadAllText(target))
         f.Close()
     End Sub
 
