@@ -363,6 +363,9 @@ Partial Public Class Main
         Dim idxSelRow As Integer = -1
         Dim idx As Integer = 0
 
+        ' A right click on a column header has opened the header menu (the grids' MouseDown).
+        If cmnContextHeader.Visible Then e.Cancel = True : Exit Sub
+
         'Damit kein Ausgangspunkt vorgegeben ist, werden zunächst alle Optionsfelder
         'unchecked gemacht.
         cmnWeekly.Checked = False
