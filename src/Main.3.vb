@@ -6,7 +6,7 @@ Partial Public Class Main
         ' Each width is stored as a fraction of the grid width, not in pixels. For example, a 150
         ' px column in a 600 px grid gives 0.25. These and the sort column and direction are read
         ' before Show_Table runs below, so they hold the layout the user left on screen.
-        If dgvIncome.ColumnCount = 5 Then
+        If dgvIncome.ColumnCount = 6 Then
             MainOptions.ColWidthInc_Categ = dgvIncome.Columns(1).Width / dgvIncome.Size.Width
             MainOptions.ColWidthInc_SubCateg = dgvIncome.Columns(2).Width / dgvIncome.Size.Width
             MainOptions.ColWidthInc_Date = dgvIncome.Columns(3).Width / dgvIncome.Size.Width
@@ -15,7 +15,7 @@ Partial Public Class Main
             MainOptions.SortIncColumn = dgvIncome.SortedColumn.Index
             MainOptions.SortIncDirection = dgvIncome.SortOrder
         End If
-        If dgvExpFix.ColumnCount = 5 Then
+        If dgvExpFix.ColumnCount = 6 Then
             MainOptions.ColWidthExpFix_Categ = dgvExpFix.Columns(1).Width / dgvExpFix.Size.Width
             MainOptions.ColWidthExpFix_SubCateg = dgvExpFix.Columns(2).Width / dgvExpFix.Size.Width
             MainOptions.ColWidthExpFix_Date = dgvExpFix.Columns(3).Width / dgvExpFix.Size.Width
@@ -24,7 +24,7 @@ Partial Public Class Main
             MainOptions.SortExpFixColumn = dgvExpFix.SortedColumn.Index
             MainOptions.SortExpFixDirection = dgvExpFix.SortOrder
         End If
-        If dgvExpVar.ColumnCount = 5 Then
+        If dgvExpVar.ColumnCount = 6 Then
             MainOptions.ColWidthExpVar_Categ = dgvExpVar.Columns(1).Width / dgvExpVar.Size.Width
             MainOptions.ColWidthExpVar_SubCateg = dgvExpVar.Columns(2).Width / dgvExpVar.Size.Width
             MainOptions.ColWidthExpVar_Date = dgvExpVar.Columns(3).Width / dgvExpVar.Size.Width

@@ -253,6 +253,19 @@ Public Class MainTests
     End Sub
 
     <Fact>
+    Sub SortOrderOfATableIsKeptThroughAPeriodChange()
+        NewHome()
+        Dim f As Main = StartMain()
+        AddEntry(f, "Income", "250")
+        AddEntry(f, "Income", "1000")
+        AddEntry(f, "Income", "12.5")
+        f.dgvIncome.Sort(f.dgvIncome.Columns(4), ComponentModel.ListSortDirection.Descending)
+        f.cmbEvalPeriod.SelectedIndex = 1
+        Assert.Equal(1000.0F, CSng(f.dgvIncome.Rows(0).Cells(4).Value))
+        f.Close()
+    End Sub
+
+    <Fact>
     Sub RewardPointBalancesSortAsNumbers()
         Dim home As String = NewHome()
         Directory.CreateDirectory(home & "HBDaten")
