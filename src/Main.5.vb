@@ -198,6 +198,7 @@ Partial Public Class Main
                 End If
             End If
         End If
+        frmProp.Dispose()
     End Sub
 
     Private Sub dgvRewPoints_MouseMove(sender As Object, e As MouseEventArgs) Handles dgvRewPoints.MouseMove
