@@ -69,6 +69,12 @@ Partial Public Class Main
 
         ' Twenty-one tooltips, indexes 0 to 20, one per button below. Each call puts new ToolTip
         ' objects in place of the old ones.
+        If Not IsNothing(ttpButtons) Then
+            For i = 0 To UBound(ttpButtons)
+                If Not IsNothing(ttpButtons(i)) Then ttpButtons(i).Dispose()
+            Next
+        End If
+
         ReDim ttpButtons(20)
 
         For i = 0 To UBound(ttpButtons)
@@ -125,6 +131,7 @@ Partial Public Class Main
 
                 grpIncome.Text = "Einnahmen"
                 grpExpenses.Text = "Ausgaben"
+                rdbExpFix.Text = "fix"
                 rdbExpVar.Text = "variabel"
                 btnAddIncExp.Text = "Hinzufügen..."
                 grpSummary.Text = "Zusammenfassung"
@@ -242,6 +249,8 @@ Partial Public Class Main
                 ttpButtons(14).SetToolTip(btnRegister, "Register Online...")
                 ttpButtons(15).SetToolTip(btnExport, "Backup and Export...")
                 ttpButtons(16).SetToolTip(btnImport, "Import...")
+                ttpButtons(17).SetToolTip(btnOverView, "Overview")
+                ttpButtons(18).SetToolTip(btnExpenses, "Distribution")
                 ttpButtons(19).SetToolTip(btnDevelopment, "Development")
                 ttpButtons(20).SetToolTip(btnPrint, "Print")
 
