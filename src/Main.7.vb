@@ -273,6 +273,7 @@ Partial Public Class Main
         ' columns never become narrower than a typical value.
         Dim sizeCurr As Single = g.MeasureString("WWW", MyFont).Width
         Dim sizeAmount As Single = g.MeasureString("WWW.WW", MyFont).Width
+        g.Dispose()
 
         If dgvIncome.ColumnCount = 6 Then
             dgvIncome.Columns(1).Width = MainOptions.ColWidthInc_Categ * dgvIncome.Width
