@@ -109,6 +109,7 @@ Partial Public Class Main
                 End If
             End If
         End If
+        FormItemChange.Dispose()
 
     End Sub
 
