@@ -143,6 +143,9 @@ Partial Public Class Main
             End If
         End If
 
+        'Release the dialog window
+        Dialog.Dispose()
+
     End Sub
 
 
