@@ -132,14 +132,14 @@ Public Class frmCalculator
         End If
     End Sub
     ''' <summary>
-    ''' On "0", or right after an operator, the label becomes a lone "-". ClickNumber then appends
-    ''' to it, so +/- followed by 5 gives "-5".
+    ''' On "0", or right after an operator, the label becomes "-0". ClickNumber then replaces the
+    ''' zero, so +/- followed by 5 gives "-5".
     ''' </summary>
     Private Sub btnSign_Click(sender As Object, e As EventArgs) Handles btnSign.Click
         'change the sign of the number
         If lblResult.Text = "0" Or OperatorClick = True Then
             'sign swap, when value is zero or when oberator was clicked before
-            lblResult.Text = "-"
+            lblResult.Text = "-0"
             OperatorClick = False
         Else
             'sign swap for a valid number
@@ -537,7 +537,7 @@ Public Class frmCalculator
     ''' </summary>
     Private Sub ClickNumber(Number As String)
         If OperatorClick = False And IstGleichClick = False And ProzentClick = False And lblResult.Text <> "0" Then
-            lblResult.Text = lblResult.Text & Number
+            lblResult.Text = If(lblResult.Text = "-0", "-", lblResult.Text) & Number
         Else
             lblResult.Text = Number
             OperatorClick = False
