@@ -139,7 +139,7 @@ Public Class frmCarryOverEdit
     End Sub
 
     Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
-        If Me.txtAmount.Text <> "" Then
+        If Me.txtAmount.Text <> "" AndAlso IsNumeric(Me.txtAmount.Text) Then
             ' A zero amount, such as "0,00", is rejected the same way as an empty field.
             If CSng(Me.txtAmount.Text) <> 0 Then
                 Me.ItemAmount = CSng(Me.txtAmount.Text)
