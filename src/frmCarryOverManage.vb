@@ -244,13 +244,15 @@ Public Class frmCarryOverManage
                     If GridView.Rows(i).Selected Then
                         selectedRow = i
                         For y = 0 To Table.Rows.Count - 1
-                            ' This match leaves out the interval column and uses only the first
-                            ' five values. The first table row that is equal in these wins.
+                            ' This match uses all six shown values, with the stored interval
+                            ' translated the same way as the grid shows it. The first table row
+                            ' that is equal in these wins.
                             If Table.Rows(y).Item(0) = CStr(GridView.Rows(i).Cells(0).Value) And
                                          Table.Rows(y).Item(1) = CStr(GridView.Rows(i).Cells(1).Value) And
                                          Table.Rows(y).Item(2) = CDate(GridView.Rows(i).Cells(2).Value) And
                                          Table.Rows(y).Item(3) = CSng(GridView.Rows(i).Cells(3).Value) And
-                                         Table.Rows(y).Item(4) = CStr(GridView.Rows(i).Cells(4).Value) Then
+                                         Table.Rows(y).Item(4) = CStr(GridView.Rows(i).Cells(4).Value) And
+                                         TranslateIntervalCarryOver(Table.Rows(y).Item(5)) = CStr(GridView.Rows(i).Cells(5).Value) Then
                                 itemOriginal = y
                                 Exit For
                             End If
@@ -306,5 +308,6 @@ Public Class frmCarryOverManage
                 GridView.Rows.Item(selectedRow).Selected = True
             End If
         End If
+        frmCarryOverEdit.Dispose()
     End Sub
 End Class
