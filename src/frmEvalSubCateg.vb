@@ -80,7 +80,7 @@ Public Class frmEvalSubCateg
                     cdlEvalSubCateg.ShowDialog()
                     GraphicOptions.ExpDistrColors(i) = cdlEvalSubCateg.Color
                 Else
-                    If i < UBound(GraphicOptions.DevDistrColors) Then
+                    If i < UBound(GraphicOptions.ExpDistrColors) Then
                         i = i + 1
                     Else
                         i = 0
@@ -230,6 +230,11 @@ Public Class frmEvalSubCateg
         Else
             FormEvaluation.Print_ColumnChart(e.Graphics, Sum_NameSubCateg, Sum_AmountSubCateg, GraphicOptions.ExpShadow, RecColumn)
         End If
+
+        BrushGray.Dispose()
+        BrushBlack.Dispose()
+        FontLine.Dispose()
+        PenBlack.Dispose()
     End Sub
 
     Private Sub SetLanguageEvaluationSubCateg()
@@ -338,7 +343,7 @@ Public Class frmEvalSubCateg
                 For i = 0 To UBound(SumExpSubCategName)
                     ' A negative amount is the error marker: its row shows the error text and the
                     ' total is set to -1 so shares are not computed from it.
-                    If SumExpSubCategAmount(i) > -1 Then
+                    If SumExpSubCategAmount(i) > -1 And TotalSumExpSubCateg > -1 Then
                         TotalSumExpSubCateg = TotalSumExpSubCateg + SumExpSubCategAmount(i)
                     Else
                         TotalSumExpSubCateg = -1
@@ -445,6 +450,8 @@ Public Class frmEvalSubCateg
         Else
             FormEvaluation.Draw_ColumnChart(ExpGraph, Sum_NameSubCateg, Sum_AmountSubCateg, picGraph, GraphicOptions.ExpShadow)
         End If
+
+        ExpGraph.Dispose()
     End Sub
 
     Public Function GetValueSubCateg_FromPosition(ByVal Position As Point, ByVal PicBox As PictureBox) As String
@@ -513,7 +520,7 @@ Public Class frmEvalSubCateg
                 End If
 
                 For i = 0 To UBound(Sum_NameSubCateg_Temp)
-                    If Sum_AmountSubCateg_Temp(i) > -1 Then
+                    If Sum_AmountSubCateg_Temp(i) > -1 And TotalValue > -1 Then
                         TotalValue = TotalValue + Sum_AmountSubCateg_Temp(i)
                     Else
                         TotalValue = -1
