@@ -249,6 +249,7 @@ Partial Public Class frmEvaluation
                         Sum_Amount_Total = Sum_Amount_Total + Sum_Amount_toConcat(Counter)
                     Else
                         Sum_Amount_Total = -1
+                        Exit For
                     End If
                 Next
 
@@ -347,6 +348,7 @@ Partial Public Class frmEvaluation
                         TotalSum = TotalSum + SumExpAmount(Row)
                     Else
                         TotalSum = -1
+                        Exit For
                     End If
                 Next
 
@@ -376,7 +378,7 @@ Partial Public Class frmEvaluation
                         End Select
                     End If
 
-                    If SumExpAmount(Row) > -1 And TotalSum > -1 Then
+                    If SumExpAmount(Row) > -1 And TotalSum > 0 Then
                         ' The share is a percentage with one decimal, so 25 of a total of 200
                         ' gives "12.5 %".
                         NewRow(3) = Format((SumExpAmount(Row) / TotalSum) * 100, "0.0") & " %"
