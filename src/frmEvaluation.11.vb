@@ -22,10 +22,10 @@ Partial Public Class frmEvaluation
 
     'DAS IST DIE SAUBERE LÖSUNG!
     Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
-        ' Draws only when a redraw was requested, so PaintNew must be True before the next repaint
-        ' or the chart is skipped.
+        ' Draws on every repaint; PaintNew is reset once a requested redraw has been drawn.
+        MyBase.OnPaint(e)
+        Draw_Chart()
         If PaintNew Then
-            Draw_Chart()
             PaintNew = False ' Set the boolean back to false to represent that it has been drawn while event is set
         End If
     End Sub
