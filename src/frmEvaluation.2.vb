@@ -125,11 +125,11 @@ Partial Public Class frmEvaluation
         If Me.Left < My.Computer.Screen.WorkingArea.Left Then
             ' Leaving the working area on any side raises the same flag that loading sets.
             PaintNew = True
-        ElseIf Me.Right > My.Computer.Screen.WorkingArea.Width Then
+        ElseIf Me.Right > My.Computer.Screen.WorkingArea.Right Then
             PaintNew = True
         ElseIf Me.Top < My.Computer.Screen.WorkingArea.Top Then
             PaintNew = True
-        ElseIf Me.Bottom > My.Computer.Screen.WorkingArea.Height Then
+        ElseIf Me.Bottom > My.Computer.Screen.WorkingArea.Bottom Then
             PaintNew = True
         End If
     End Sub
