@@ -48,6 +48,7 @@ Partial Public Class frmEvaluation
     Private Sub btnOptions_Click(sender As Object, e As EventArgs) Handles btnOptions.Click
         Dim EvalOptions As New frmEvalOptions()
         EvalOptions.ShowDialog()
+        EvalOptions.Dispose()
 
         lblShowValue.Text = ""
         lblShowValue.Visible = False
@@ -363,6 +364,7 @@ Partial Public Class frmEvaluation
                 EvalOptions.ShowDialog()
             End If
         End If
+        EvalOptions.Dispose()
 
         lblShowValue.Text = ""
         lblShowValue.Visible = False
@@ -533,6 +535,7 @@ Partial Public Class frmEvaluation
 
             Next
         End If
+        EvalSubCateg.Dispose()
 
     End Sub
 
@@ -606,6 +609,8 @@ Partial Public Class frmEvaluation
             End If
 
         End If
+
+        If g IsNot Nothing Then g.Dispose()
 
     End Sub
 
