@@ -3,7 +3,7 @@ Partial Public Class frmEvaluation
 
     ''' <summary>
     ''' Draws four columns into ChartGraphic: income, fixed, variable and balance. The tallest value
-    ''' fills 80% of PicHeight above a 10% bottom margin. Returns early without disposing anything
+    ''' fills 80% of PicHeight above a 10% bottom margin. Returns early without disposing ChartGraphic
     ''' on a zero-sized box, a -1 sum or all-zero sums. Otherwise it disposes ChartGraphic, so the
     ''' caller must not draw on it afterwards.
     ''' </summary>
@@ -30,7 +30,10 @@ Partial Public Class frmEvaluation
         End If
 
         ' This also keeps the font size below above zero, which Font requires.
-        If PicHeight = 0 Or PicWidth = 0 Then Exit Sub
+        If PicHeight = 0 Or PicWidth = 0 Then
+            DisposeAll(ShPen, ShFreibuch, FreiInc, FreiExpFix, FreiExpVar, FreiSaldo, SCF)
+            Exit Sub
+        End If
         Dim Shadow_Size As Single = 0.0125 * PicWidth
         Dim Spalt_Size As Single = 0.16
         Dim MinHeight As Single = 0.1
@@ -73,11 +76,17 @@ Partial Public Class frmEvaluation
 
         '-----------------------ENDE: ABRUFEN AUSGABESPRACHE UND SETZEN DER STANDARDWERTE-----------------------
 
-        If SumInc = -1 Or SumExpFix = -1 Or SumExpVar = -1 Then Exit Sub
+        If SumInc = -1 Or SumExpFix = -1 Or SumExpVar = -1 Then
+            DisposeAll(ShPen, ShFreibuch, FreiInc, FreiExpFix, FreiExpVar, FreiSaldo, SCF, ichFont)
+            Exit Sub
+        End If
         ' Together with the -1 check this keeps maxVal above zero in the non-negative branch, so
         ' no height there divides by zero. Below zero the divisor maxVal + |minVal| is positive
         ' anyway.
-        If SumInc = 0 And SumExpFix = 0 And SumExpVar = 0 Then Exit Sub
+        If SumInc = 0 And SumExpFix = 0 And SumExpVar = 0 Then
+            DisposeAll(ShPen, ShFreibuch, FreiInc, FreiExpFix, FreiExpVar, FreiSaldo, SCF, ichFont)
+            Exit Sub
+        End If
 
         ShPen.Width = PicHeight * 0.0025
 
@@ -217,7 +226,15 @@ Partial Public Class frmEvaluation
         FreiExpFix.Dispose()
         FreiExpVar.Dispose()
         FreiSaldo.Dispose()
+        ShFreibuch.Dispose()
+        ichFont.Dispose()
 
+    End Sub
+
+    Private Sub DisposeAll(ByVal ParamArray items() As IDisposable)
+        For Each item As IDisposable In items
+            If item IsNot Nothing Then item.Dispose()
+        Next
     End Sub
 
 End Class
