@@ -252,6 +252,14 @@ Partial Public Class frmEvaluation
         Next
         'X-Achse zeichnen
         Graphic.DrawLine(PenDash, CSng(GrW * 0.1), CSng(picEval.Height - GrH * 0.1), CSng(GrW * 0.9), CSng(picEval.Height - GrH * 0.1))
+        AxisFont.Dispose()
+        PenDash.Dispose()
+        PenBorder.Dispose()
+        TextBrush.Dispose()
+        BrushIncom.Dispose()
+        BrushFixE.Dispose()
+        BrushVarE.Dispose()
+        ShadowBrush.Dispose()
     End Sub
     ''' <summary>
     ''' Draws one slice per entry, sized by its share of the total. Names and amounts must have the
@@ -290,6 +298,7 @@ Partial Public Class frmEvaluation
                         ' final sum is above 0, which also keeps the share division from dividing
                         ' by zero.
                         Summe = -1
+                        Exit For
                     End If
                 Next
                 'Kreisdiagramm zeichnen
@@ -355,6 +364,7 @@ Partial Public Class frmEvaluation
                 For iLoop = 0 To UBound(SumExpName)
                     AmountMax = Math.Max(AmountMax, SumExpAmount(iLoop))
                 Next
+                If AmountMax <= 0 Then AmountMax = 1
 
                 'Breiten kalkulieren
                 ibh = CSng(GrW * 0.8 / (1.5 * (UBound(SumExpName) + 1) + 0.5))
@@ -387,7 +397,7 @@ Partial Public Class frmEvaluation
                                 Graphic.DrawString(Format(SumExpAmount(iLoop), "0.00"), AxisFont, TextBrush, CurXSpot + ibh / 2 - Graphic.MeasureString(Format(SumExpAmount(iLoop), "0.00"), AxisFont).Width / 2, CurYSpot - Graphic.MeasureString("X", AxisFont).Height * 1.3)
                             Else
                                 'Hintergrund färben
-                                Graphic.FillRectangle(BackgroundBrush, CurXSpot, CSng(CurYSpot - Graphic.MeasureString("X", AxisFont).Height * 1.3), Graphic.MeasureString("X", AxisFont).Width, CSng(Graphic.MeasureString("X", AxisFont).Height * 1.3))
+                                Graphic.FillRectangle(BackgroundBrush, CurXSpot, CSng(CurYSpot - Graphic.MeasureString("X", AxisFont).Height * 1.3), Graphic.MeasureString(Format(SumExpAmount(iLoop), "0.00"), AxisFont).Width, CSng(Graphic.MeasureString("X", AxisFont).Height * 1.3))
                                 'Zahlwert darstellen
                                 Graphic.DrawString(Format(SumExpAmount(iLoop), "0.00"), AxisFont, TextBrush, CurXSpot, CurYSpot - Graphic.MeasureString("X", AxisFont).Height * 1.3)
                             End If
@@ -406,8 +416,14 @@ Partial Public Class frmEvaluation
                     Farbe = Farbe + 1
                 Next
                 Graphic.DrawLine(PenDash, CSng(0.1 * GrW), CSng(PicBox.Height - GrH * 0.1), CSng(GrW - 0.1 * GrW), CSng(PicBox.Height - GrH * 0.1))
+                AxisFont.Dispose()
             End If
         End If
+        BrushSumExp.Dispose()
+        ShadowBrush.Dispose()
+        BackgroundBrush.Dispose()
+        TextBrush.Dispose()
+        PenDash.Dispose()
     End Sub
 
 End Class
