@@ -42,8 +42,8 @@ Partial Public Class frmEvaluation
         'Array für Datum-Tag-Text
         Dim DateDayText() As String = Nothing
         ' Y pixel of the current and of the previous plotted point; -1 in SumNeg means no earlier
-        ' point yet.
-        Dim SumPos, SumNeg As Single
+        ' point yet. ElementDistPrev is the X pixel of the previous plotted point.
+        Dim SumPos, SumNeg, ElementDistPrev As Single
         'Maximum eines Diagramms 
         Dim ChrtMax As Single
         'Range zwischen Minimum und Maximum 
@@ -72,7 +72,14 @@ Partial Public Class frmEvaluation
             picMaxHeight = picSingleLen
         End If
         'Breite zu schmal oder Array mit Namen und Tabellen darf nicht leer sein 
-        If picMaxHeight = 0.0! Or picSingleLen = 0.0! Then Return
+        If picMaxHeight = 0.0! Or picSingleLen = 0.0! Then
+            GridPen.Dispose()
+            MarkPen.Dispose()
+            LinePen.Dispose()
+            DrawBrush.Dispose()
+            FillBrush.Dispose()
+            Return
+        End If
 
         'Schrift einstellen 
         MarkFont = New Font("Microsoft Sans Serif", CSng(picMaxHeight * 0.02))
@@ -243,13 +250,13 @@ Partial Public Class frmEvaluation
                             Graphic.FillEllipse(FillBrush, ElementDist - CSng(picSingleLen * 0.003), SumPos - CSng(picSingleLen * 0.003), CSng(picSingleLen * 0.006), CSng(picSingleLen * 0.006))
                             'bei Zahlen gibt es Übergänge
                             If SumNeg > -1 Then
-                                ' The line runs from one step to the left at the height of the
-                                ' last plotted point. SumNeg is still -1 before the first point,
-                                ' so that point gets no line.
-                                Graphic.DrawLine(LinePen, ElementDist - NumAddDays, SumNeg, ElementDist, SumPos)
+                                ' The line runs from the last plotted point. SumNeg is still -1
+                                ' before the first point, so that point gets no line.
+                                Graphic.DrawLine(LinePen, ElementDistPrev, SumNeg, ElementDist, SumPos)
                             End If
                             'Zahlenübergang wird als nächstes gespeichert, um als Zahlenwert zu fungieren 
                             SumNeg = SumPos
+                            ElementDistPrev = ElementDist
                         End If
                         ' The step is outside the value check, so a skipped row still takes up its
                         ' slot on the time axis and later points stay on their own dates.
@@ -258,6 +265,14 @@ Partial Public Class frmEvaluation
                 End If
             Next i
         End If
+
+        'Zeichenobjekte freigeben
+        GridPen.Dispose()
+        MarkPen.Dispose()
+        LinePen.Dispose()
+        DrawBrush.Dispose()
+        FillBrush.Dispose()
+        MarkFont.Dispose()
     End Sub
 
     Private Sub prdEvalChart_PrintPage(sender As Object, e As System.Drawing.Printing.PrintPageEventArgs) Handles prdEvalChart.PrintPage
