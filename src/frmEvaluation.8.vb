@@ -247,7 +247,7 @@ Partial Public Class frmEvaluation
                         If SumExpShow(DataIndex) Then NumOutputValues += 1
                     Next
                 Else
-                    NumOutputValues = UBound(SumExpName)
+                    NumOutputValues = UBound(SumExpName) + 1
                 End If
 
                 ' Portrait uses two columns and landscape three, so landscape shrinks the font
@@ -330,10 +330,10 @@ Partial Public Class frmEvaluation
                             ' The white box starts at the left edge of the amount and reaches a
                             ' paper width to the right. It blanks any part of a long name that
                             ' would run under the right-aligned amount.
-                            Graphic.FillRectangle(Brushes.White, CSng(LegendPosX + (RectLegend.Width * 0.46 - Graphic.MeasureString(Amount, PrintFontNormal).Width)), LegendPosY, CSng(prdEvalChart.DefaultPageSettings.PaperSize.Width), LineHeight)
+                            Graphic.FillRectangle(Brushes.White, CSng(LegendPosX + (RectLegend.Width * 0.46 - Graphic.MeasureString(Amount, FontLegend).Width)), LegendPosY, CSng(prdEvalChart.DefaultPageSettings.PaperSize.Width), LineHeight)
                             Graphic.DrawString(Amount, FontLegend, Brushes.Black, LegendPosX + (RectLegend.Width * 0.46 - Graphic.MeasureString(Amount, FontLegend).Width), LegendPosY)
                         Else
-                            Graphic.FillRectangle(Brushes.White, CSng(LegendPosX + (RectLegend.Width * 0.3 - Graphic.MeasureString(Amount, PrintFontNormal).Width)), LegendPosY, CSng(prdEvalChart.DefaultPageSettings.PaperSize.Width), LineHeight)
+                            Graphic.FillRectangle(Brushes.White, CSng(LegendPosX + (RectLegend.Width * 0.3 - Graphic.MeasureString(Amount, FontLegend).Width)), LegendPosY, CSng(prdEvalChart.DefaultPageSettings.PaperSize.Width), LineHeight)
                             Graphic.DrawString(Amount, FontLegend, Brushes.Black, LegendPosX + (RectLegend.Width * 0.3 - Graphic.MeasureString(Amount, FontLegend).Width), LegendPosY)
                         End If
 
@@ -372,6 +372,7 @@ Partial Public Class frmEvaluation
                         MasterSum += SumExpAmount(DataIndex)
                     Else
                         MasterSum = -1
+                        Exit For
                     End If
                 Next
                 If MasterSum > -1 Then
