@@ -58,6 +58,7 @@ Partial Public Class frmEvaluation
                     ' SumMax starts at 0, so negative amounts never lower it.
                     SumMax = Math.Max(SumMax, SumExpAmount(iSearch))
                 Next
+                If SumMax = 0 Then SumMax = 1
                 'Dimensioning the bars
                 WidthBar = (RectChart.Width * 0.8) / (1.5 * (UBound(SumExpName) + 1) + 0.5)
                 ' Bar layout: n bars plus n + 1 gaps of half a bar fill 80% of the width, which
@@ -89,7 +90,7 @@ Partial Public Class frmEvaluation
                                 Graphic.DrawString(Format(SumExpAmount(iSearch), "0.00"), PrintFont, BrushText, XPos + WidthBar / 2 - Graphic.MeasureString(Format(SumExpAmount(iSearch), "0.00"), PrintFont).Width / 2, YPos - Graphic.MeasureString("X", PrintFont).Height * 1.3)
                             Else
                                 'White background for the black font above the pillar
-                                Graphic.FillRectangle(BrushBackgr, XPos, CSng(YPos - Graphic.MeasureString("X", PrintFont).Height * 1.3), Graphic.MeasureString("X", PrintFont).Width, CSng(Graphic.MeasureString("X", PrintFont).Height * 1.3))
+                                Graphic.FillRectangle(BrushBackgr, XPos, CSng(YPos - Graphic.MeasureString("X", PrintFont).Height * 1.3), Graphic.MeasureString(Format(SumExpAmount(iSearch), "0.00"), PrintFont).Width, CSng(Graphic.MeasureString("X", PrintFont).Height * 1.3))
                                 'Black font above the pillar
                                 Graphic.DrawString(Format(SumExpAmount(iSearch), "0.00"), PrintFont, BrushText, XPos, YPos - Graphic.MeasureString("X", PrintFont).Height * 1.3)
                             End If
@@ -106,8 +107,14 @@ Partial Public Class frmEvaluation
                 Next iSearch
                 'Draw base line
                 Graphic.DrawLine(PenGrayS, CSng(RectChart.Left + 0.1 * RectChart.Width), CSng(RectChart.Top + RectChart.Height * 0.9), CSng(RectChart.Left + 0.9 * RectChart.Width), CSng(RectChart.Top + RectChart.Height * 0.9))
+                PrintFont.Dispose()
             End If
         End If
+        BrushFill.Dispose()
+        BrushShadow.Dispose()
+        BrushBackgr.Dispose()
+        BrushText.Dispose()
+        PenGrayS.Dispose()
     End Sub
 
     ''' <summary>
@@ -124,6 +131,7 @@ Partial Public Class frmEvaluation
         Dim SumMax As Single = 0
         Dim XPos, YPos As Single
         Dim DeltaYCoord As Single = 0
+        Dim DeltaXCoord As Single = 0
         Dim XInc_Coord As Single = 0
         Dim DayIndicator(11) As String
         Dim DayIndicator_Full(6) As String
@@ -253,14 +261,20 @@ Partial Public Class frmEvaluation
                             'Draw plot point
                             Graphic.FillEllipse(Brush_Dot, CSng(XPos - RectChart.Width * 0.003), CSng(YPos - RectChart.Width * 0.003), CSng(RectChart.Width * 0.006), CSng(RectChart.Width * 0.006))
                             'Draw plot with line
-                            If DeltaYCoord <> -1 Then Graphic.DrawLine(PenLine, XPos - XInc_Coord, DeltaYCoord, XPos, YPos)
+                            If DeltaYCoord <> -1 Then Graphic.DrawLine(PenLine, DeltaXCoord, DeltaYCoord, XPos, YPos)
                             DeltaYCoord = YPos
+                            DeltaXCoord = XPos
                         End If
                         XPos = XPos + XInc_Coord
                     Next iList
                 End If
             Next
         End If
+        PenGray.Dispose()
+        PenGrayS.Dispose()
+        BrushText.Dispose()
+        PenLine.Dispose()
+        Brush_Dot.Dispose()
     End Sub
 
     ''' <summary>
@@ -271,6 +285,11 @@ Partial Public Class frmEvaluation
 
         ' A new set of seven ToolTips is created on every call. Indices 0 to 6 must match the
         ' SetToolTip calls below.
+        If Not IsNothing(ttpButtons) Then
+            For iCount = 0 To UBound(ttpButtons)
+                If Not IsNothing(ttpButtons(iCount)) Then ttpButtons(iCount).Dispose()
+            Next iCount
+        End If
         ReDim ttpButtons(6)
         For iCount = 0 To UBound(ttpButtons)
             ttpButtons(iCount) = New ToolTip
