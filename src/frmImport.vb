@@ -36,13 +36,13 @@ Public Class frmImport
             If UBound(FileName) >= 0 Then
                 For i = 0 To UBound(FileName) Step 1
                     Try
-                        Dim fileStream As New FileStream(FileName(i), FileMode.Open, FileAccess.Read)
-                        Dim BinReader As New BinaryReader(fileStream)
+                        Using fileStream As New FileStream(FileName(i), FileMode.Open, FileAccess.Read), BinReader As New BinaryReader(fileStream)
 
-                        ' The first string of a backup file is assigned to a Date, so it must
-                        ' convert to a date. Files that fail to open or convert are dropped by the
-                        ' empty Catch and never listed.
-                        DateAndTime = BinReader.ReadString
+                            ' The first string of a backup file is assigned to a Date, so it must
+                            ' convert to a date. Files that fail to open or convert are dropped by the
+                            ' empty Catch and never listed.
+                            DateAndTime = BinReader.ReadString
+                        End Using
 
                         NewRow = DGVTable.NewRow
                         NewRow(0) = DateAndTime
@@ -62,10 +62,9 @@ Public Class frmImport
                 If UBound(FileName) >= 0 Then
                     For i = 0 To UBound(FileName) Step 1
                         Try
-                            Dim fileStream As New FileStream(FileName(i), FileMode.Open, FileAccess.Read)
-                            Dim BinReader As New BinaryReader(fileStream)
-
-                            DateAndTime = BinReader.ReadString
+                            Using fileStream As New FileStream(FileName(i), FileMode.Open, FileAccess.Read), BinReader As New BinaryReader(fileStream)
+                                DateAndTime = BinReader.ReadString
+                            End Using
 
                             NewRow = DGVTable.NewRow
                             NewRow(0) = DateAndTime
@@ -151,7 +150,7 @@ Public Class frmImport
             ' The checks run in order, so a name matching income wins over the others, and a name
             ' matching nothing falls back to Income. And binds tighter than Or, so the fixed test
             ' reads (ausgaben and fix) or (expenses and fix).
-            If FileName.ToLower.Contains("einnahmen") = True Or FileName.Contains("income") = True Then
+            If FileName.ToLower.Contains("einnahmen") = True Or FileName.ToLower.Contains("income") = True Then
                 rdbIncome.Checked = True
                 rdbExpFix.Checked = False
                 rdbExpVar.Checked = False
@@ -167,7 +166,7 @@ Public Class frmImport
             ElseIf FileName.ToLower.Contains("ausgaben") = True And
                 FileName.ToLower.Contains("variabel") = True Or
                 FileName.ToLower.Contains("expenses") = True And
-                FileName.ToLower.Contains("variabel") = True Then
+                FileName.ToLower.Contains("variable") = True Then
                 rdbIncome.Checked = False
                 rdbExpFix.Checked = False
                 rdbExpVar.Checked = True
