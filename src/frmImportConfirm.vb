@@ -74,7 +74,7 @@ Public Class frmImportConfirm
 
             ' The backup data sits in a folder named like the file without ".hbb", e.g.
             ' "C:\Backup\data.hbb" gives "C:\Backup\data".
-            BackupFile = Me.FileName.Replace(".hbb", "")
+            BackupFile = If(Me.FileName.EndsWith(".hbb", StringComparison.OrdinalIgnoreCase), Me.FileName.Substring(0, Me.FileName.Length - 4), Me.FileName)
 
             'Step 1: Read in main data
             Read_HBData(BackupFile & "\")
@@ -93,21 +93,21 @@ Public Class frmImportConfirm
             'Star Money Tables:
             Try
                 'Step 0: Detect column separator
-                Dim FStr As New FileStream(Me.FileName, FileMode.Open, FileAccess.Read)
-                Dim DStr As New StreamReader(FStr)
-                ' Only the header line decides the separator. Tab wins over semicolon, and
-                ' semicolon wins over comma. For example, "Category;Date<tab>Amount" gives tab. An
-                ' empty file throws here; the message is shown and ColSep stays "".
-                InputHeaderLine = DStr.ReadLine()
+                Using FStr As New FileStream(Me.FileName, FileMode.Open, FileAccess.Read), DStr As New StreamReader(FStr)
+                    ' Only the header line decides the separator. Tab wins over semicolon, and
+                    ' semicolon wins over comma. For example, "Category;Date<tab>Amount" gives tab. An
+                    ' empty file throws here; the message is shown and ColSep stays "".
+                    InputHeaderLine = DStr.ReadLine()
 
-                If InputHeaderLine.Contains(vbTab) Then
-                    ColSep = vbTab
-                ElseIf InputHeaderLine.Contains(";") Then
-                    ColSep = ";"
-                Else
-                    ColSep = ","
-                End If
-                DStr.Close()
+                    If InputHeaderLine.Contains(vbTab) Then
+                        ColSep = vbTab
+                    ElseIf InputHeaderLine.Contains(";") Then
+                        ColSep = ";"
+                    Else
+                        ColSep = ","
+                    End If
+                    DStr.Close()
+                End Using
             Catch ex As Exception
                 MsgBox(ex.Message, , MsgTitle)
             End Try
@@ -173,11 +173,11 @@ Public Class frmImportConfirm
         If Me.TableName = "Backup" Then
             'Read out stored time from backup file
             Try
-                Dim fileStream As FileStream = New FileStream(Me.FileName, FileMode.Open, FileAccess.Read)
-                Dim binReader As BinaryReader = New BinaryReader(fileStream)
-                ' The backup file starts with a length-prefixed string. It is parsed as a date
-                ' using the current culture.
-                time = CDate(binReader.ReadString())
+                Using fileStream As FileStream = New FileStream(Me.FileName, FileMode.Open, FileAccess.Read), binReader As BinaryReader = New BinaryReader(fileStream)
+                    ' The backup file starts with a length-prefixed string. It is parsed as a date
+                    ' using the current culture.
+                    time = CDate(binReader.ReadString())
+                End Using
             Catch ex As Exception
 
                 ' Any language other than "Deutsch" falls back to English.
