@@ -488,16 +488,16 @@ Public Class frmMainPrint
             Case "Deutsch"
                 PrintCompleteText = "Zusammenfassung für " & StartDate & " - " & EndDate
                 ' Page is zero-based, so the printed number is Page + 1.
-                e.Graphics.DrawString("Seite " & Page + 1, PrintFontSmall, Brushes.Black, PrintBorderLeft, PrintFrame_TablePageX.Bottom + 0.02 * Me.Height)
+                e.Graphics.DrawString("Seite " & Page + 1, PrintFontSmall, Brushes.Black, PrintBorderLeft, PrintFrame_TablePageX.Bottom + 0.02 * PrintHeight)
             Case "English"
                 PrintCompleteText = "Overview of " & StartDate & " - " & EndDate
-                e.Graphics.DrawString("Page " & Page + 1, PrintFontSmall, Brushes.Black, PrintBorderLeft, PrintFrame_TablePageX.Bottom + 0.02 * Me.Height)
+                e.Graphics.DrawString("Page " & Page + 1, PrintFontSmall, Brushes.Black, PrintBorderLeft, PrintFrame_TablePageX.Bottom + 0.02 * PrintHeight)
             Case "Espanol"
                 PrintCompleteText = "Vista general de " & StartDate & " - " & EndDate
-                e.Graphics.DrawString("Página " & Page + 1, PrintFontSmall, Brushes.Black, PrintBorderLeft, PrintFrame_TablePageX.Bottom + 0.02 * Me.Height)
+                e.Graphics.DrawString("Página " & Page + 1, PrintFontSmall, Brushes.Black, PrintBorderLeft, PrintFrame_TablePageX.Bottom + 0.02 * PrintHeight)
             Case Else
                 PrintCompleteText = "Overview of " & StartDate & " - " & EndDate
-                e.Graphics.DrawString("Seite " & Page + 1, PrintFontSmall, Brushes.Black, PrintBorderLeft, PrintFrame_TablePageX.Bottom + 0.02 * Me.Height)
+                e.Graphics.DrawString("Seite " & Page + 1, PrintFontSmall, Brushes.Black, PrintBorderLeft, PrintFrame_TablePageX.Bottom + 0.02 * PrintHeight)
         End Select
 
         e.Graphics.DrawString(PrintCompleteText, PrintFontBig_Bold, Brushes.Black, PrintFrame_Head.Left + PrintFrame_Head.Width / 2 - e.Graphics.MeasureString(PrintCompleteText, PrintFontBig_Bold).Width / 2,
@@ -560,6 +560,7 @@ Public Class frmMainPrint
             e.HasMorePages = True
             Page = Page + 1
         End If
+        BorderPen.Dispose()
 
     End Sub
 
@@ -1081,7 +1082,11 @@ Public Class frmMainPrint
 
             ' Returns before any scaling when all three sums are zero, because every column height
             ' is divided by the largest value.
-            If EvalSumInc = 0 And EvalSumExpFix = 0 And EvalSumExpVar = 0 Then Exit Sub
+            If EvalSumInc = 0 And EvalSumExpFix = 0 And EvalSumExpVar = 0 Then
+                Y_Start = FrameRectangle.Bottom
+                Finished = True
+                Exit Sub
+            End If
 
             ' Max_Out and Min_Val span all four columns, including the balance, so together they
             ' set the vertical range of the chart.
@@ -1467,7 +1472,7 @@ Public Class frmMainPrint
                 Dim MainRec As New Rectangle(PrintFrame_TablePageX.Left, Y_Start, PrintFrame_TablePageX.Width, PrintFrame_TablePageX.Height / 2 - PrintLineSpacingNormal_Bold * RelHeadHeight - PrintLineSpacingNormal_Bold)
                 Graphic.DrawRectangle(FramePen, MainRec)
 
-                Graphic.DrawString(Heading(0), PrintFont_Bold, Brushes.Black, CaptionHeadRec.Left + CaptionHeadRec.Width / 2 - Graphic.MeasureString(Heading(0), PrintFont_Bold).Width / 2, CaptionHeadRec.Top + CaptionHeadRec.Height / 2 - Graphic.MeasureString("X", PrintFont_Bold).Width / 2)
+                Graphic.DrawString(Heading(0), PrintFont_Bold, Brushes.Black, CaptionHeadRec.Left + CaptionHeadRec.Width / 2 - Graphic.MeasureString(Heading(0), PrintFont_Bold).Width / 2, CaptionHeadRec.Top + CaptionHeadRec.Height / 2 - Graphic.MeasureString("X", PrintFont_Bold).Height / 2)
                 If rdbChartPie.Checked = True Then
                     Print_PieChart(Graphic, Sum_NameInc, Sum_AmountInc, MainRec, GraphicOptions.ExpShadow)
                 Else
@@ -1493,7 +1498,7 @@ Public Class frmMainPrint
                     Dim MainRec As New Rectangle(PrintFrame_TablePageX.Left, Y_Start, PrintFrame_TablePageX.Width, PrintFrame_TablePageX.Height / 2 - PrintLineSpacingNormal_Bold * RelHeadHeight - PrintLineSpacingNormal_Bold)
                     Graphic.DrawRectangle(FramePen, MainRec)
 
-                    Graphic.DrawString(Heading(1), PrintFont_Bold, Brushes.Black, CaptionHeadRec.Left + CaptionHeadRec.Width / 2 - Graphic.MeasureString(Heading(1), PrintFont_Bold).Width / 2, CaptionHeadRec.Top + CaptionHeadRec.Height / 2 - Graphic.MeasureString("X", PrintFont_Bold).Width / 2)
+                    Graphic.DrawString(Heading(1), PrintFont_Bold, Brushes.Black, CaptionHeadRec.Left + CaptionHeadRec.Width / 2 - Graphic.MeasureString(Heading(1), PrintFont_Bold).Width / 2, CaptionHeadRec.Top + CaptionHeadRec.Height / 2 - Graphic.MeasureString("X", PrintFont_Bold).Height / 2)
                     If rdbChartPie.Checked = True Then
                         Print_PieChart(Graphic, Sum_NameExpFix, Sum_AmountExpFix, MainRec, GraphicOptions.ExpShadow)
                     Else
@@ -1517,7 +1522,7 @@ Public Class frmMainPrint
                         Dim MainRec As New Rectangle(PrintFrame_TablePageX.Left, Y_Start, PrintFrame_TablePageX.Width, PrintFrame_TablePageX.Height / 2 - PrintLineSpacingNormal_Bold * RelHeadHeight - PrintLineSpacingNormal_Bold)
                         Graphic.DrawRectangle(FramePen, MainRec)
 
-                        Graphic.DrawString(Heading(2), PrintFont_Bold, Brushes.Black, CaptionHeadRec.Left + CaptionHeadRec.Width / 2 - Graphic.MeasureString(Heading(2), PrintFont_Bold).Width / 2, CaptionHeadRec.Top + CaptionHeadRec.Height / 2 - Graphic.MeasureString("X", PrintFont_Bold).Width / 2)
+                        Graphic.DrawString(Heading(2), PrintFont_Bold, Brushes.Black, CaptionHeadRec.Left + CaptionHeadRec.Width / 2 - Graphic.MeasureString(Heading(2), PrintFont_Bold).Width / 2, CaptionHeadRec.Top + CaptionHeadRec.Height / 2 - Graphic.MeasureString("X", PrintFont_Bold).Height / 2)
                         If rdbChartPie.Checked = True Then
                             Print_PieChart(Graphic, Sum_NameExpVar, Sum_AmountExpVar, MainRec, GraphicOptions.ExpShadow)
                         Else
@@ -1559,7 +1564,7 @@ Public Class frmMainPrint
             If UBound(SumName) = UBound(SumAmount) Then
 
                 For i = 0 To UBound(SumName)
-                    If SumAmount(i) > -1 Then
+                    If SumAmount(i) > -1 And ChartTotal > -1 Then
                         ChartTotal = ChartTotal + SumAmount(i)
                     Else
                         ChartTotal = -1
@@ -1620,7 +1625,7 @@ Public Class frmMainPrint
                     Degree_Total = Chart_FrameRec.Top + Chart_FrameRec.Height * 0.9 - SumAmount(i) / ChartMax * Chart_FrameRec.Height * 0.8
                     ' Amounts of -1 or below are not drawn, but the colour index still advances so
                     ' the colours stay in step with the legend.
-                    If SumAmount(i) > -1 Then
+                    If SumAmount(i) > -1 And ChartMax > 0 Then
                         If Shadow = True Then Graphic.FillRectangle(ShadowBrush, Distance + SpacingX_Shadow, Degree_Total + SpacingX_Shadow, WidthRec, CSng(SumAmount(i) / ChartMax * Chart_FrameRec.Height * 0.8 - SpacingX_Shadow))
                         Graphic.FillRectangle(ColorBrush, Distance, Degree_Total, WidthRec, CSng(SumAmount(i) / ChartMax * Chart_FrameRec.Height * 0.8))
                     End If
@@ -1682,7 +1687,7 @@ Public Class frmMainPrint
                 Dim MainRec As New Rectangle(PrintFrame_TablePageX.Left, Y_Start, PrintFrame_TablePageX.Width, PrintFrame_TablePageX.Height / 2 - PrintLineSpacingNormal_Bold * RelHeadHeight - PrintLineSpacingNormal_Bold)
                 Graphic.DrawRectangle(FramePen, MainRec)
 
-                Graphic.DrawString(Heading(0), PrintFont_Bold, Brushes.Black, CaptionHeadRec.Left + CaptionHeadRec.Width / 2 - Graphic.MeasureString(Heading(0), PrintFont_Bold).Width / 2, CaptionHeadRec.Top + CaptionHeadRec.Height / 2 - Graphic.MeasureString("X", PrintFont_Bold).Width / 2)
+                Graphic.DrawString(Heading(0), PrintFont_Bold, Brushes.Black, CaptionHeadRec.Left + CaptionHeadRec.Width / 2 - Graphic.MeasureString(Heading(0), PrintFont_Bold).Width / 2, CaptionHeadRec.Top + CaptionHeadRec.Height / 2 - Graphic.MeasureString("X", PrintFont_Bold).Height / 2)
                 Print_DevChart(Graphic, TableDevelopmentInc, Sum_NameInc, MainRec, GraphicOptions.DevGridLines)
                 Printed_Income_Development = True
                 Y_Start = MainRec.Bottom + PrintLineSpacingNormal_Bold
@@ -1702,7 +1707,7 @@ Public Class frmMainPrint
                     Dim MainRec As New Rectangle(PrintFrame_TablePageX.Left, Y_Start, PrintFrame_TablePageX.Width, PrintFrame_TablePageX.Height / 2 - PrintLineSpacingNormal_Bold * RelHeadHeight - PrintLineSpacingNormal_Bold)
                     Graphic.DrawRectangle(FramePen, MainRec)
 
-                    Graphic.DrawString(Heading(1), PrintFont_Bold, Brushes.Black, CaptionHeadRec.Left + CaptionHeadRec.Width / 2 - Graphic.MeasureString(Heading(1), PrintFont_Bold).Width / 2, CaptionHeadRec.Top + CaptionHeadRec.Height / 2 - Graphic.MeasureString("X", PrintFont_Bold).Width / 2)
+                    Graphic.DrawString(Heading(1), PrintFont_Bold, Brushes.Black, CaptionHeadRec.Left + CaptionHeadRec.Width / 2 - Graphic.MeasureString(Heading(1), PrintFont_Bold).Width / 2, CaptionHeadRec.Top + CaptionHeadRec.Height / 2 - Graphic.MeasureString("X", PrintFont_Bold).Height / 2)
                     Print_DevChart(Graphic, TableDevelopmentExpFix, Sum_NameExpFix, MainRec, GraphicOptions.DevGridLines)
                     Printed_ExpFix_Development = True
                     Y_Start = MainRec.Bottom + PrintLineSpacingNormal_Bold
@@ -1722,7 +1727,7 @@ Public Class frmMainPrint
                         Dim MainRec As New Rectangle(PrintFrame_TablePageX.Left, Y_Start, PrintFrame_TablePageX.Width, PrintFrame_TablePageX.Height / 2 - PrintLineSpacingNormal_Bold * RelHeadHeight - PrintLineSpacingNormal_Bold)
                         Graphic.DrawRectangle(FramePen, MainRec)
 
-                        Graphic.DrawString(Heading(2), PrintFont_Bold, Brushes.Black, CaptionHeadRec.Left + CaptionHeadRec.Width / 2 - Graphic.MeasureString(Heading(2), PrintFont_Bold).Width / 2, CaptionHeadRec.Top + CaptionHeadRec.Height / 2 - Graphic.MeasureString("X", PrintFont_Bold).Width / 2)
+                        Graphic.DrawString(Heading(2), PrintFont_Bold, Brushes.Black, CaptionHeadRec.Left + CaptionHeadRec.Width / 2 - Graphic.MeasureString(Heading(2), PrintFont_Bold).Width / 2, CaptionHeadRec.Top + CaptionHeadRec.Height / 2 - Graphic.MeasureString("X", PrintFont_Bold).Height / 2)
                         Print_DevChart(Graphic, TableDevelopmentExpVar, Sum_NameExpVar, MainRec, GraphicOptions.DevGridLines)
                         Y_Start = MainRec.Bottom
                     End If
@@ -1743,7 +1748,7 @@ Public Class frmMainPrint
         Dim Num_Day As Integer = 0
         Dim ChartMax As Single = 0
         Dim i, j As Integer
-        Dim X_Start, Y_RecOut, Y_RecPrevious As Single
+        Dim X_Start, Y_RecOut, X_RecPrevious, Y_RecPrevious As Single
         Dim XScale_Dist As Single = 0
         Dim Leg_Month(11), Leg_Day(6) As String
         Dim StringDate() As String = Nothing
@@ -1846,11 +1851,11 @@ Public Class frmMainPrint
                             ' the 10% bottom band.
                             Y_RecOut = DevDevelopmentRec.Top + DevDevelopmentRec.Height - DevDevelopmentRec.Height * 0.1 - TableDevelopment(i).Rows(j).Item(1) / YScale_Dist * DevDevelopmentRec.Height * 0.8
                             Graphic.FillEllipse(DevDevelopmentBrush, CSng(X_Start - DevDevelopmentRec.Width * 0.003), CSng(Y_RecOut - DevDevelopmentRec.Width * 0.003), CSng(DevDevelopmentRec.Width * 0.006), CSng(DevDevelopmentRec.Width * 0.006))
-                            ' A line joins each point to the position one spacing to its left, at
-                            ' the last drawn height.
+                            ' A line joins each point to the last drawn point.
                             If Y_RecPrevious <> -1 Then
-                                Graphic.DrawLine(DevDevelopmentPen, X_Start - XScale_Dist, Y_RecPrevious, X_Start, Y_RecOut)
+                                Graphic.DrawLine(DevDevelopmentPen, X_RecPrevious, Y_RecPrevious, X_Start, Y_RecOut)
                             End If
+                            X_RecPrevious = X_Start
                             Y_RecPrevious = Y_RecOut
                         End If
                         ' X advances for every row, drawn or not, so positions stay aligned with
@@ -1901,7 +1906,7 @@ Public Class frmMainPrint
 
                 If DistrChartLeg = True Then
                     For i = 0 To UBound(SumName)
-                        If SumAmount(i) > -1 Then
+                        If SumAmount(i) > -1 And ChartTotal > -1 Then
                             ChartTotal = ChartTotal + SumAmount(i)
                         Else
                             ChartTotal = -1
