@@ -216,7 +216,7 @@ Public Class frmOptions
 
         ' neue Währung als "DefCurr" setzen, nur wenn Währung auch in Liste ist (sonst ist keine Währung definiert / DefCurr = "")
 
-        If cmbCurrCurrencies.SelectedIndex <= UBound(Currencies) Then
+        If cmbCurrCurrencies.SelectedIndex > -1 And cmbCurrCurrencies.SelectedIndex <= UBound(Currencies) Then
             TempOptions.DefCurr.Name = cmbCurrCurrencies.SelectedItem
 
             'prüfen, ob "DefCurr" = "BaseCurr", denn dann sind Differenzen = 0   
@@ -232,10 +232,10 @@ Public Class frmOptions
                     TempOptions.DefCurr.Factor = Currencies(cmbCurrCurrencies.SelectedIndex).Factor
                     TempOptions.DefCurr.CurrencyDate = Currencies(cmbCurrCurrencies.SelectedIndex).CurrencyDate
                 Else ' Umrechnung beruht auf einem festen Wert, welcher vom User eingegeben wurde
-                    If txtCurFixExchRate.Text <> "" Then
+                    If IsNumeric(txtCurFixExchRate.Text) Then
                         ' CSng reads the text using the current culture's decimal separator, for
                         ' example "0,6800" under a German culture. Text that is not a number
-                        ' raises an exception here.
+                        ' gets the prompt below instead.
                         TempOptions.DefCurr.Factor = CSng(txtCurFixExchRate.Text)
                         TempOptions.DefCurr.CurrencyDate = Today
                     Else
@@ -610,6 +610,8 @@ Public Class frmOptions
             End If
         End If
 
+        frmEditCateg.Dispose()
+
     End Sub
 
     ''' <summary>
@@ -865,7 +867,7 @@ Public Class frmOptions
     ''' </summary>
     Private Sub cmbCurrCurrencies_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbCurrCurrencies.SelectedIndexChanged
 
-        If cmbCurrCurrencies.SelectedIndex <= UBound(Currencies) Then
+        If cmbCurrCurrencies.SelectedIndex > -1 And cmbCurrCurrencies.SelectedIndex <= UBound(Currencies) Then
 
             '2. wird nur gemacht wenn die aktuelle Währung (cmbCurrCurrencies.SelectedItem)
             '   ungleich Basis-Währung (MainOptions.BaseCurr.Name) ist,
@@ -1413,6 +1415,7 @@ Public Class frmOptions
         OptionTarget.CurrentExchRate = OptionSource.CurrentExchRate
         OptionTarget.DefCurr.Name = OptionSource.DefCurr.Name
         OptionTarget.DefCurr.Factor = OptionSource.DefCurr.Factor
+        OptionTarget.DefCurr.CurrencyDate = OptionSource.DefCurr.CurrencyDate
 
         OptionTarget.ShowRewardPoints = OptionSource.ShowRewardPoints
 
@@ -2207,7 +2210,7 @@ Public Class frmOptions
         If IsNothing(KategTyp) = False Then
             For i = 0 To UBound(KategTyp)
                 'existieren die Subcategorien?
-                If UBound(KategTyp(i).SubCateg) > 0 Then
+                If UBound(KategTyp(i).SubCateg) > 0 And UBound(KategTyp(i).SubCateg) = lstSubCateg.Items.Count Then
                     For ii = 0 To UBound(KategTyp(i).SubCateg) - 1
                         'sind ii-te Element des Arrays so groß wie die Anzahl Einträge in Listbox für Subcategorien, dann sind alle subcats gleich
                         If KategTyp(i).SubCateg(ii) = lstSubCateg.Items(ii) Then
