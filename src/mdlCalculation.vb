@@ -150,6 +150,7 @@ Module mdlCalculation
                 End If
             End If
         End If
+        FormStartEndSelect.Dispose()
     End Sub
 
     'Bestimmt Anzahl der Monate, Anzahl der (vollen) Wochen und die Anzahl der Tage für einen gegebenen Zeitraum
@@ -163,12 +164,14 @@ Module mdlCalculation
             NumMonth = EndDate.Month - StartDate.Month + 1
             ' Week numbers follow FirstFourDayWeek with Monday as first day.
             NumWeeks = GreCal.GetWeekOfYear(EndDate, Globalization.CalendarWeekRule.FirstFourDayWeek, DayOfWeek.Monday) - GreCal.GetWeekOfYear(StartDate, Globalization.CalendarWeekRule.FirstFourDayWeek, DayOfWeek.Monday) + 1
+            If StartDate.Month = 1 And GreCal.GetWeekOfYear(StartDate, Globalization.CalendarWeekRule.FirstFourDayWeek, DayOfWeek.Monday) > GreCal.GetWeekOfYear(EndDate, Globalization.CalendarWeekRule.FirstFourDayWeek, DayOfWeek.Monday) Then NumWeeks = NumWeeks + GreCal.GetWeekOfYear(StartDate, Globalization.CalendarWeekRule.FirstFourDayWeek, DayOfWeek.Monday)
             NumDays = GreCal.GetDayOfYear(EndDate) - GreCal.GetDayOfYear(StartDate) + 1
         Else
             ' Example: Nov 2023 to Feb 2024 gives (12-11+1) + 0*12 + 2 = 4.
             NumMonth = (12 - StartDate.Month + 1) + ((EndDate.Year - StartDate.Year) - 1) * 12 + EndDate.Month
             DatCalc = New Date(StartDate.Year, 12, 31)
             NumWeeks = GreCal.GetWeekOfYear(DatCalc, Globalization.CalendarWeekRule.FirstFourDayWeek, DayOfWeek.Monday) - GreCal.GetWeekOfYear(StartDate, Globalization.CalendarWeekRule.FirstFourDayWeek, DayOfWeek.Monday) + 1
+            If StartDate.Month = 1 And GreCal.GetWeekOfYear(StartDate, Globalization.CalendarWeekRule.FirstFourDayWeek, DayOfWeek.Monday) > 50 Then NumWeeks = NumWeeks + GreCal.GetWeekOfYear(StartDate, Globalization.CalendarWeekRule.FirstFourDayWeek, DayOfWeek.Monday)
 
             For i = StartDate.Year + 1 To EndDate.Year
                 DatCalc = New Date(i, 12, 31)
@@ -249,7 +252,7 @@ Module mdlCalculation
 
                     If flag Then
                         'Array vergrößern
-                        If Summe_Betrag(0) = 0 Then
+                        If UBound(Summe_Name) = 0 And Summe_Betrag(0) = 0 And IsNothing(Summe_Name(0)) Then
                             ReDim Summe_Name(0)
                             ReDim Summe_Betrag(0)
                         Else
