@@ -1,7 +1,7 @@
 Imports System.Globalization
 
 ''' <summary>
-''' Both checks remove characters in place. Each removal moves the cursor index back by one so the
+''' Both checks remove characters in place. Removals move the cursor index back so the
 ''' caret stays near the edit.
 ''' </summary>
 Module mdlCheckFunctions
@@ -39,12 +39,12 @@ Module mdlCheckFunctions
                         Else
                             'Zeichen aus der Eingabe löschen
                             Eingabe = Eingabe.Remove(Zag, 1)
-                            SelIndex = SelIndex - 1
+                            If Zag < SelIndex Then SelIndex = SelIndex - 1
                         End If
                     Case Else
                         'Zeichen aus der Eingabe löschen
                         Eingabe = Eingabe.Remove(Zag, 1)
-                        SelIndex = SelIndex - 1
+                        If Zag < SelIndex Then SelIndex = SelIndex - 1
                 End Select
             Loop
         End If
