@@ -265,7 +265,7 @@ Module mdlDataInOut
                     MainOptions.BaseCurr.Name = "CAD"
                 Case "en-US"
                     MainOptions.BaseCurr.Name = "USD"
-                Case "en-UK"
+                Case "en-GB"
                     MainOptions.BaseCurr.Name = "GBP"
                 Case "en-AU"
                     MainOptions.BaseCurr.Name = "AUD"
@@ -671,9 +671,10 @@ Module mdlDataInOut
                     Loop
                 End If
 
-                Streamreader.Close()
             Catch ex As Exception
 
+            Finally
+                Streamreader.Close()
             End Try
         Catch ex As Exception
 
@@ -684,9 +685,14 @@ Module mdlDataInOut
         If MainOptions.CurrentExchRate = True Then
             Try
                 Dim reader As XmlReader = XmlReader.Create(url)
-                reader.MoveToContent()
+                Dim xml As XNode
+                Try
+                    reader.MoveToContent()
 
-                Dim xml As XNode = XNode.ReadFrom(reader)
+                    xml = XNode.ReadFrom(reader)
+                Finally
+                    reader.Close()
+                End Try
                 Dim XMLLines() As String = Split(xml.ToString, Chr(10))
                 Dim CI As Integer = -1
                 Dim RI As Integer = -1
@@ -1017,9 +1023,8 @@ Module mdlDataInOut
                     BinaerWriter.Write(Category(i).SubCateg(j))
                 Next
             Next
-            BinaerWriter.Close()
-
         End If
+        BinaerWriter.Close()
 
 
     End Sub
@@ -1127,6 +1132,8 @@ Module mdlDataInOut
                 Streamreader.Close()
             Catch ex As Exception
                 MsgBox(ex.Message)
+            Finally
+                Streamreader.Close()
             End Try
         Catch ex As Exception
 
@@ -1240,11 +1247,11 @@ Module mdlDataInOut
                     OutputLine = "<tr>"
                     For j = 0 To ExportTable.Columns.Count - 1
                         If CStr(ExportTable.Rows(i).Item(j)).ToLower.Contains("http") = True Then
-                            OutputLine = OutputLine + "<td><a href='" & ExportTable.Rows(i).Item(j) & "'>" & ExportTable.Rows(i).Item(j) & "</a></td>"
+                            OutputLine = OutputLine + "<td><a href='" & Net.WebUtility.HtmlEncode(CStr(ExportTable.Rows(i).Item(j))) & "'>" & Net.WebUtility.HtmlEncode(CStr(ExportTable.Rows(i).Item(j))) & "</a></td>"
                         ElseIf IsNumeric(ExportTable.Rows(i).Item(j)) Then
                             OutputLine += "<td style='text-align: right'>" + Format(CSng(ExportTable.Rows(i).Item(j)), "0.00") + "</td>"
                         Else
-                            OutputLine = OutputLine + "<td>" & ExportTable.Rows(i).Item(j) & "</td>"
+                            OutputLine = OutputLine + "<td>" & Net.WebUtility.HtmlEncode(CStr(ExportTable.Rows(i).Item(j))) & "</td>"
                         End If
 
                     Next
