@@ -31,6 +31,7 @@ Module mdlMiscFunct
 
             'Import column names from Table1 to Table2
             Table2 = Table1.Clone()
+            Table2.TableName = TableName
 
             'Import data from Table1 to Table2
             If Table1.Rows.Count > 0 Then
@@ -502,9 +503,9 @@ Module mdlMiscFunct
                         'Need to update the expense for current month/year 
                         If AmountEuro = -1 Then
                             ' A failed conversion overwrites the month's sum with -1. Later
-                            ' amounts for the same month are then added onto that -1.
+                            ' amounts for the same month leave that -1 in place.
                             TableMonthlyDistr.Rows(RowFound).Item(2) = -1
-                        Else
+                        ElseIf TableMonthlyDistr.Rows(RowFound).Item(2) <> -1 Then
                             TableMonthlyDistr.Rows(RowFound).Item(2) = TableMonthlyDistr.Rows(RowFound).Item(2) + AmountEuro
                         End If
 
@@ -1569,8 +1570,8 @@ Module mdlMiscFunct
 
         'Check if table for day intervals has content and if all items have been entered
         If Not IsNothing(TableCarryOverItems) And Not IsNothing(Table) Then
-            ' If Table has no rows, nothing is carried over at all, even when templates are due.
-            If TableCarryOverItems.Rows.Count > 0 And Table.Rows.Count > 0 Then
+            ' If Table has no rows, every due occurrence is carried over.
+            If TableCarryOverItems.Rows.Count > 0 Then
 
                 For i = 0 To TableCarryOverItems.Rows.Count - 1
 
