@@ -118,6 +118,28 @@ Public Class EvaluationTests
         Assert.NotNull(pdf)
         Assert.StartsWith("%PDF", File.ReadAllText(pdf).Substring(0, 4))
         f.Close()
+
+        ' an entry of 0.00 gives three zero sums: the overview chart still ends the print
+        Dim home As String = NewHome()
+        Directory.CreateDirectory(home & "HBDaten")
+        File.WriteAllText(home & "HBDaten/DataIncome_70.csv", "ID;Category;Sub category;Date;Amount;Currency" & vbCrLf & "1;Salary;;" & Today.ToShortDateString() & ";" & Format(0, "0.00") & ";USD" & vbCrLf)
+        f = StartMain()
+        pages = 0
+        OnDialog(Of frmMainPrint)(Sub(d)
+                                      d.chkTableSummary.Checked = False
+                                      d.chkTableAllItems.Checked = False
+                                      d.chkChartDistribution.Checked = False
+                                      d.chkChartDevelopment.Checked = False
+                                      AddHandler d.pdcMainPrint.PrintPage, Sub(s, e)
+                                                                               pages += 1
+                                                                               e.Cancel = pages > 5
+                                                                           End Sub
+                                      AnswerCommonDialog(d.pdlMainPrint)
+                                      Click(d.btnPrint)
+                                  End Sub)
+        Click(f.btnPrint)
+        Assert.Equal(1, pages)
+        f.Close()
     End Sub
 
 End Class

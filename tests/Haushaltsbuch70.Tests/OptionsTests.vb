@@ -86,11 +86,17 @@ Public Class OptionsTests
         Click(f.btnAddIncExp)
         Dim before As String = f.lblIncCurr.Text
         Dim other As String = If(before = "EUR", "USD", "EUR")
+        Dim prompt As Func(Of String) = Nothing
         ChangeOptions(f, Sub(d)
                              d.cmbCurrCurrencies.SelectedItem = other
                              d.rdbUseFixExchRate.Checked = True
+                             ' a rate that is no number is asked for again
+                             d.txtCurFixExchRate.Text = "two"
+                             prompt = AnswerMsgBox("OK")
+                             Click(d.btnOK)
                              d.txtCurFixExchRate.Text = Format(2, "0.0000")
                          End Sub)
+        Assert.Equal("Please enter a value for the exchange rate of the currency!", prompt())
         Assert.Equal(other, f.lblIncCurr.Text)
         Assert.Equal(Format(500, "0.00"), f.lblSumIncAmount.Text)
         ' an amount entered in the new currency counts at face value
@@ -219,12 +225,19 @@ Public Class OptionsTests
         Next
         Assert.Equal(2, TableCarryOverIncome.Rows.Count)
         Dim shownInterval As String = Nothing
+        Dim asked As Func(Of String) = Nothing
         OnDialog(Of frmOptions)(Sub(d)
                                     OnDialog(Of frmCarryOverManage)(Sub(m)
                                                                         m.dgvIncome.ClearSelection()
                                                                         m.dgvIncome.Rows(0).Selected = True
                                                                         OnDialog(Of frmCarryOverEdit)(Sub(ed)
                                                                                                           shownInterval = CStr(ed.cmbInterval.SelectedItem)
+                                                                                                          ' an amount that is no number is asked for again
+                                                                                                          Dim amount As String = ed.txtAmount.Text
+                                                                                                          ed.txtAmount.Text = "five"
+                                                                                                          asked = AnswerMsgBox("OK")
+                                                                                                          Click(ed.btnOK)
+                                                                                                          ed.txtAmount.Text = amount
                                                                                                           ed.cmbInterval.SelectedIndex = 6
                                                                                                           ed.nudInterval.Value = 10
                                                                                                           ed.cmbEvery.SelectedIndex = 0
@@ -242,6 +255,7 @@ Public Class OptionsTests
                                 End Sub)
         Click(f.btnOptions)
         Assert.Equal(TranslateIntervalCarryOver("1_m"), shownInterval)
+        Assert.Equal("Please enter an amount!", asked())
         Assert.Equal(1, TableCarryOverIncome.Rows.Count)
         Assert.Equal("10_d", CStr(TableCarryOverIncome.Rows(0)(5)))
         f.Close()

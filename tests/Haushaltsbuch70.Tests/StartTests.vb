@@ -17,6 +17,18 @@ Public Class StartTests
                                     "HBDaten/DataIncome_70.csv", "HBDaten/DataExpFix_70.csv", "HBDaten/DataExpVar_70.csv"}
             Assert.True(File.Exists(home & name), name)
         Next
+
+        ' a first start under British English takes the pound as currency
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        NewHome()
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+        Try
+            f = StartMain()
+            Assert.Equal("GBP", f.lblIncCurr.Text)
+            f.Close()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
     End Sub
 
 End Class

@@ -13,6 +13,10 @@ Module TestHelpers
             t.Stop()
         Next
         Waiting.Clear()
+        ' Windows that a failed test left open would wait for answers that do not come.
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            f.Dispose()
+        Next
         Dim dir As String = Path.Combine(Path.GetTempPath(), "hb-test-" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
         HomePath = dir
         Return dir

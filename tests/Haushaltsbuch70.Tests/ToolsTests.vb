@@ -138,6 +138,11 @@ Public Class ToolsTests
         c.btn5.PerformClick()
         c.btnSign.PerformClick()
         Assert.Equal("-5", c.lblResult.Text)
+        ' +/- on a cleared calculator, then an operator
+        For Each b As Button In {c.btnCE, c.btnSign, c.btnPlus, c.btn3, c.btnEqual}
+            b.PerformClick()
+        Next
+        Assert.Equal("3", c.lblResult.Text)
         For Each key As Char In ChrW(27) & "8/4*3" & ChrW(13)
             Raise(c, "KeyPress_Anywhere", c, New KeyPressEventArgs(key))
         Next
