@@ -14,12 +14,12 @@ Partial Public Class frmEvaluation
         Dim PicHeight, PicWidth As Single
         Dim StartPointX As Single = 0
         Dim ShPen As New Pen(Color.DarkGray)
-        Dim ShFreibuch As New SolidBrush(Color.Gray)
-        Dim FreiInc As New SolidBrush(GraphicOptions.OvervColumnCol_1)
-        Dim FreiExpFix As New SolidBrush(GraphicOptions.OvervColumnCol_2)
-        Dim FreiExpVar As New SolidBrush(GraphicOptions.OvervColumnCol_3)
-        Dim FreiSaldo As New SolidBrush(GraphicOptions.OvervColumnCol_4)
-        Dim SCF As New SolidBrush(Color.Black)
+        Dim ShadowBrush As New SolidBrush(Color.Gray)
+        Dim BrushInc As New SolidBrush(GraphicOptions.OvervColumnCol_1)
+        Dim BrushExpFix As New SolidBrush(GraphicOptions.OvervColumnCol_2)
+        Dim BrushExpVar As New SolidBrush(GraphicOptions.OvervColumnCol_3)
+        Dim BrushBalance As New SolidBrush(GraphicOptions.OvervColumnCol_4)
+        Dim TextBrush As New SolidBrush(Color.Black)
         PicWidth = picEval.Width
         ' PicHeight is the smaller side, so the chart area is never taller than it is wide.
         ' Vertical positions still count up from the real bottom edge, picEval.Height.
@@ -31,7 +31,7 @@ Partial Public Class frmEvaluation
 
         ' This also keeps the font size below above zero, which Font requires.
         If PicHeight = 0 Or PicWidth = 0 Then
-            DisposeAll(ShPen, ShFreibuch, FreiInc, FreiExpFix, FreiExpVar, FreiSaldo, SCF)
+            DisposeAll(ShPen, ShadowBrush, BrushInc, BrushExpFix, BrushExpVar, BrushBalance, TextBrush)
             Exit Sub
         End If
         Dim Shadow_Size As Single = 0.0125 * PicWidth
@@ -43,7 +43,7 @@ Partial Public Class frmEvaluation
         ' next at 160.
         Dim ColWidth As Single = (PicWidth - 2 * MinHeight * PicWidth) / 4 - Spalt_Size * PicWidth
         ' Text scales with the box at 2% of PicHeight, e.g. 12 points at 600.
-        Dim ichFont As New Font("Microsoft Sans Serif", PicHeight * 0.02)
+        Dim AxisFont As New Font("Microsoft Sans Serif", PicHeight * 0.02)
 
         ' Any other language setting falls back to the English labels.
         Select Case MainOptions.Language
@@ -77,14 +77,14 @@ Partial Public Class frmEvaluation
         '-----------------------ENDE: ABRUFEN AUSGABESPRACHE UND SETZEN DER STANDARDWERTE-----------------------
 
         If SumInc = -1 Or SumExpFix = -1 Or SumExpVar = -1 Then
-            DisposeAll(ShPen, ShFreibuch, FreiInc, FreiExpFix, FreiExpVar, FreiSaldo, SCF, ichFont)
+            DisposeAll(ShPen, ShadowBrush, BrushInc, BrushExpFix, BrushExpVar, BrushBalance, TextBrush, AxisFont)
             Exit Sub
         End If
         ' Together with the -1 check this keeps maxVal above zero in the non-negative branch, so
         ' no height there divides by zero. Below zero the divisor maxVal + |minVal| is positive
         ' anyway.
         If SumInc = 0 And SumExpFix = 0 And SumExpVar = 0 Then
-            DisposeAll(ShPen, ShFreibuch, FreiInc, FreiExpFix, FreiExpVar, FreiSaldo, SCF, ichFont)
+            DisposeAll(ShPen, ShadowBrush, BrushInc, BrushExpFix, BrushExpVar, BrushBalance, TextBrush, AxisFont)
             Exit Sub
         End If
 
@@ -111,40 +111,40 @@ Partial Public Class frmEvaluation
             ' offset edge.
             If Shadow = True Then
                 'Zeichne Inc Shadow
-                ChartGraphic.FillRectangle(ShFreibuch, StartPointX + ColWidth / 2 + Shadow_Size, CSng(picEval.Height - PicHeight * 0.1 + Shadow_Size - (SumInc + Math.Abs(minVal)) / (maxVal + Math.Abs(minVal)) * PicHeight * 0.8), Spalt_Size * PicWidth, CSng(SumInc / (maxVal + Math.Abs(minVal)) * PicHeight * 0.8 - Shadow_Size))
+                ChartGraphic.FillRectangle(ShadowBrush, StartPointX + ColWidth / 2 + Shadow_Size, CSng(picEval.Height - PicHeight * 0.1 + Shadow_Size - (SumInc + Math.Abs(minVal)) / (maxVal + Math.Abs(minVal)) * PicHeight * 0.8), Spalt_Size * PicWidth, CSng(SumInc / (maxVal + Math.Abs(minVal)) * PicHeight * 0.8 - Shadow_Size))
             End If
             'Zeichne Inc Diagramm
-            ChartGraphic.FillRectangle(FreiInc, StartPointX + ColWidth / 2, CSng(picEval.Height - PicHeight * 0.1 - (SumInc + Math.Abs(minVal)) / (maxVal + Math.Abs(minVal)) * PicHeight * 0.8), Spalt_Size * PicWidth, CSng(SumInc / (maxVal + Math.Abs(minVal)) * PicHeight * 0.8))
+            ChartGraphic.FillRectangle(BrushInc, StartPointX + ColWidth / 2, CSng(picEval.Height - PicHeight * 0.1 - (SumInc + Math.Abs(minVal)) / (maxVal + Math.Abs(minVal)) * PicHeight * 0.8), Spalt_Size * PicWidth, CSng(SumInc / (maxVal + Math.Abs(minVal)) * PicHeight * 0.8))
 
             ' The category label sits 2% of PicHeight below the zero line, centred on the bar by
             ' half its measured width.
-            ChartGraphic.DrawString(Scale(0), ichFont, SCF, StartPointX + ColWidth / 2 + Spalt_Size * PicWidth / 2 - (ChartGraphic.MeasureString(Scale(0), ichFont).Width / 2), CSng(picEval.Height - PicHeight * 0.08 - Math.Abs(minVal) / (maxVal + (Math.Abs(minVal))) * PicHeight * 0.8))
+            ChartGraphic.DrawString(Scale(0), AxisFont, TextBrush, StartPointX + ColWidth / 2 + Spalt_Size * PicWidth / 2 - (ChartGraphic.MeasureString(Scale(0), AxisFont).Width / 2), CSng(picEval.Height - PicHeight * 0.08 - Math.Abs(minVal) / (maxVal + (Math.Abs(minVal))) * PicHeight * 0.8))
             ' The value label sits 5% of PicHeight above the bar top. "0.00" follows the current
             ' culture, so 1234.5 shows as 1234.50 or 1234,50 before the currency name.
-            If GraphicOptions.OvervShowValues = True Then ChartGraphic.DrawString(Format(SumInc, "0.00") & " " & MainOptions.DefCurr.Name, ichFont, SCF, StartPointX + ColWidth / 2 + Spalt_Size * PicWidth / 2 - (ChartGraphic.MeasureString(Format(SumInc, "0.00") & " " & MainOptions.DefCurr.Name, ichFont).Width / 2), CSng(picEval.Height - PicHeight * 0.15 - (SumInc + Math.Abs(minVal)) / (maxVal + Math.Abs(minVal)) * PicHeight * 0.8))
+            If GraphicOptions.OvervShowValues = True Then ChartGraphic.DrawString(Format(SumInc, "0.00") & " " & MainOptions.DefCurr.Name, AxisFont, TextBrush, StartPointX + ColWidth / 2 + Spalt_Size * PicWidth / 2 - (ChartGraphic.MeasureString(Format(SumInc, "0.00") & " " & MainOptions.DefCurr.Name, AxisFont).Width / 2), CSng(picEval.Height - PicHeight * 0.15 - (SumInc + Math.Abs(minVal)) / (maxVal + Math.Abs(minVal)) * PicHeight * 0.8))
             ' Move one slot, bar width plus gap, which is 0.2 * PicWidth.
             StartPointX = StartPointX + Spalt_Size * PicWidth + ColWidth
 
             If Shadow = True Then
                 'Zeichne ExpFix Shadow
-                ChartGraphic.FillRectangle(ShFreibuch, StartPointX + ColWidth / 2 + Shadow_Size, CSng(picEval.Height - PicHeight * 0.1 + Shadow_Size - (SumExpFix + Math.Abs(minVal)) / (maxVal + Math.Abs(minVal)) * PicHeight * 0.8), Spalt_Size * PicWidth, CSng(SumExpFix / (maxVal + Math.Abs(minVal)) * PicHeight * 0.8 - Shadow_Size))
+                ChartGraphic.FillRectangle(ShadowBrush, StartPointX + ColWidth / 2 + Shadow_Size, CSng(picEval.Height - PicHeight * 0.1 + Shadow_Size - (SumExpFix + Math.Abs(minVal)) / (maxVal + Math.Abs(minVal)) * PicHeight * 0.8), Spalt_Size * PicWidth, CSng(SumExpFix / (maxVal + Math.Abs(minVal)) * PicHeight * 0.8 - Shadow_Size))
             End If
             'Zeichne ExpFix Diagramm
-            ChartGraphic.FillRectangle(FreiExpFix, StartPointX + ColWidth / 2, CSng(picEval.Height - PicHeight * 0.1 - (SumExpFix + Math.Abs(minVal)) / (maxVal + Math.Abs(minVal)) * PicHeight * 0.8), Spalt_Size * PicWidth, CSng(SumExpFix / (maxVal + Math.Abs(minVal)) * PicHeight * 0.8))
+            ChartGraphic.FillRectangle(BrushExpFix, StartPointX + ColWidth / 2, CSng(picEval.Height - PicHeight * 0.1 - (SumExpFix + Math.Abs(minVal)) / (maxVal + Math.Abs(minVal)) * PicHeight * 0.8), Spalt_Size * PicWidth, CSng(SumExpFix / (maxVal + Math.Abs(minVal)) * PicHeight * 0.8))
 
-            ChartGraphic.DrawString(Scale(1), ichFont, SCF, StartPointX + ColWidth / 2 + Spalt_Size * PicWidth / 2 - (ChartGraphic.MeasureString(Scale(1), ichFont).Width / 2), CSng(picEval.Height - PicHeight * 0.08 - Math.Abs(minVal) / (maxVal + (Math.Abs(minVal))) * PicHeight * 0.8))
-            If GraphicOptions.OvervShowValues = True Then ChartGraphic.DrawString(Format(SumExpFix, "0.00") & " " & MainOptions.DefCurr.Name, ichFont, SCF, StartPointX + ColWidth / 2 + Spalt_Size * PicWidth / 2 - (ChartGraphic.MeasureString(Format(SumExpFix, "0.00") & " " & MainOptions.DefCurr.Name, ichFont).Width / 2), CSng(picEval.Height - PicHeight * 0.15 - (SumExpFix + Math.Abs(minVal)) / (maxVal + Math.Abs(minVal)) * PicHeight * 0.8))
+            ChartGraphic.DrawString(Scale(1), AxisFont, TextBrush, StartPointX + ColWidth / 2 + Spalt_Size * PicWidth / 2 - (ChartGraphic.MeasureString(Scale(1), AxisFont).Width / 2), CSng(picEval.Height - PicHeight * 0.08 - Math.Abs(minVal) / (maxVal + (Math.Abs(minVal))) * PicHeight * 0.8))
+            If GraphicOptions.OvervShowValues = True Then ChartGraphic.DrawString(Format(SumExpFix, "0.00") & " " & MainOptions.DefCurr.Name, AxisFont, TextBrush, StartPointX + ColWidth / 2 + Spalt_Size * PicWidth / 2 - (ChartGraphic.MeasureString(Format(SumExpFix, "0.00") & " " & MainOptions.DefCurr.Name, AxisFont).Width / 2), CSng(picEval.Height - PicHeight * 0.15 - (SumExpFix + Math.Abs(minVal)) / (maxVal + Math.Abs(minVal)) * PicHeight * 0.8))
             StartPointX = StartPointX + Spalt_Size * PicWidth + ColWidth
 
             If Shadow = True Then
                 'Zeichne ExpVar Shadow
-                ChartGraphic.FillRectangle(ShFreibuch, StartPointX + ColWidth / 2 + Shadow_Size, CSng(picEval.Height - PicHeight * 0.1 + Shadow_Size - (SumExpVar + Math.Abs(minVal)) / (maxVal + Math.Abs(minVal)) * PicHeight * 0.8), Spalt_Size * PicWidth, CSng(SumExpVar / (maxVal + Math.Abs(minVal)) * PicHeight * 0.8 - Shadow_Size))
+                ChartGraphic.FillRectangle(ShadowBrush, StartPointX + ColWidth / 2 + Shadow_Size, CSng(picEval.Height - PicHeight * 0.1 + Shadow_Size - (SumExpVar + Math.Abs(minVal)) / (maxVal + Math.Abs(minVal)) * PicHeight * 0.8), Spalt_Size * PicWidth, CSng(SumExpVar / (maxVal + Math.Abs(minVal)) * PicHeight * 0.8 - Shadow_Size))
             End If
             'Zeichne ExpVar Diagramm
-            ChartGraphic.FillRectangle(FreiExpVar, StartPointX + ColWidth / 2, CSng(picEval.Height - PicHeight * 0.1 - (SumExpVar + Math.Abs(minVal)) / (maxVal + Math.Abs(minVal)) * PicHeight * 0.8), Spalt_Size * PicWidth, CSng(SumExpVar / (maxVal + Math.Abs(minVal)) * PicHeight * 0.8))
+            ChartGraphic.FillRectangle(BrushExpVar, StartPointX + ColWidth / 2, CSng(picEval.Height - PicHeight * 0.1 - (SumExpVar + Math.Abs(minVal)) / (maxVal + Math.Abs(minVal)) * PicHeight * 0.8), Spalt_Size * PicWidth, CSng(SumExpVar / (maxVal + Math.Abs(minVal)) * PicHeight * 0.8))
 
-            ChartGraphic.DrawString(Scale(2), ichFont, SCF, StartPointX + ColWidth / 2 + Spalt_Size * PicWidth / 2 - (ChartGraphic.MeasureString(Scale(2), ichFont).Width / 2), CSng(picEval.Height - PicHeight * 0.08 - Math.Abs(minVal) / (maxVal + (Math.Abs(minVal))) * PicHeight * 0.8))
-            If GraphicOptions.OvervShowValues = True Then ChartGraphic.DrawString(Format(SumExpVar, "0.00") & " " & MainOptions.DefCurr.Name, ichFont, SCF, StartPointX + ColWidth / 2 + Spalt_Size * PicWidth / 2 - (ChartGraphic.MeasureString(Format(SumExpVar, "0.00") & " " & MainOptions.DefCurr.Name, ichFont).Width / 2), CSng(picEval.Height - PicHeight * 0.15 - (SumExpVar + Math.Abs(minVal)) / (maxVal + Math.Abs(minVal)) * PicHeight * 0.8))
+            ChartGraphic.DrawString(Scale(2), AxisFont, TextBrush, StartPointX + ColWidth / 2 + Spalt_Size * PicWidth / 2 - (ChartGraphic.MeasureString(Scale(2), AxisFont).Width / 2), CSng(picEval.Height - PicHeight * 0.08 - Math.Abs(minVal) / (maxVal + (Math.Abs(minVal))) * PicHeight * 0.8))
+            If GraphicOptions.OvervShowValues = True Then ChartGraphic.DrawString(Format(SumExpVar, "0.00") & " " & MainOptions.DefCurr.Name, AxisFont, TextBrush, StartPointX + ColWidth / 2 + Spalt_Size * PicWidth / 2 - (ChartGraphic.MeasureString(Format(SumExpVar, "0.00") & " " & MainOptions.DefCurr.Name, AxisFont).Width / 2), CSng(picEval.Height - PicHeight * 0.15 - (SumExpVar + Math.Abs(minVal)) / (maxVal + Math.Abs(minVal)) * PicHeight * 0.8))
             StartPointX = StartPointX + Spalt_Size * PicWidth + ColWidth
 
             ' Here the balance column hangs below the zero line with height |minVal| and is always
@@ -152,15 +152,15 @@ Partial Public Class frmEvaluation
             ' foot.
             If Shadow = True Then
                 'Zeichne Saldo Shadow
-                ChartGraphic.FillRectangle(ShFreibuch, StartPointX + ColWidth / 2 + Shadow_Size, CSng(picEval.Height - PicHeight * 0.1 - Math.Abs(minVal) / (maxVal + Math.Abs(minVal)) * PicHeight * 0.8), Spalt_Size * PicWidth, CSng(Math.Abs(minVal) / (maxVal + Math.Abs(minVal)) * PicHeight * 0.8 + Shadow_Size))
+                ChartGraphic.FillRectangle(ShadowBrush, StartPointX + ColWidth / 2 + Shadow_Size, CSng(picEval.Height - PicHeight * 0.1 - Math.Abs(minVal) / (maxVal + Math.Abs(minVal)) * PicHeight * 0.8), Spalt_Size * PicWidth, CSng(Math.Abs(minVal) / (maxVal + Math.Abs(minVal)) * PicHeight * 0.8 + Shadow_Size))
             End If
             'Zeichne Saldo Diagramm
-            ChartGraphic.FillRectangle(FreiSaldo, StartPointX + ColWidth / 2, CSng(picEval.Height - PicHeight * 0.1 - Math.Abs(minVal) / (maxVal + Math.Abs(minVal)) * PicHeight * 0.8), Spalt_Size * PicWidth, CSng(Math.Abs(minVal) / (maxVal + Math.Abs(minVal)) * PicHeight * 0.8))
+            ChartGraphic.FillRectangle(BrushBalance, StartPointX + ColWidth / 2, CSng(picEval.Height - PicHeight * 0.1 - Math.Abs(minVal) / (maxVal + Math.Abs(minVal)) * PicHeight * 0.8), Spalt_Size * PicWidth, CSng(Math.Abs(minVal) / (maxVal + Math.Abs(minVal)) * PicHeight * 0.8))
 
             ' The loss label goes above the zero line because the bar fills the space below it.
             ' The value goes under the bar, whose foot is at the bottom margin.
-            ChartGraphic.DrawString(Scale(3), ichFont, SCF, StartPointX + ColWidth / 2 + Spalt_Size * PicWidth / 2 - (ChartGraphic.MeasureString(Scale(3), ichFont).Width / 2), CSng(picEval.Height - PicHeight * 0.15 - Math.Abs(minVal) / (maxVal + (Math.Abs(minVal))) * PicHeight * 0.8))
-            If GraphicOptions.OvervShowValues = True Then ChartGraphic.DrawString(Format(SumInc - (SumExpFix + SumExpVar), "0.00") & " " & MainOptions.DefCurr.Name, ichFont, SCF, StartPointX + ColWidth / 2 + Spalt_Size * PicWidth / 2 - (ChartGraphic.MeasureString(Format(SumInc - (SumExpFix + SumExpVar), "0.00") & " " & MainOptions.DefCurr.Name, ichFont).Width / 2), CSng(picEval.Height - PicHeight * 0.07))
+            ChartGraphic.DrawString(Scale(3), AxisFont, TextBrush, StartPointX + ColWidth / 2 + Spalt_Size * PicWidth / 2 - (ChartGraphic.MeasureString(Scale(3), AxisFont).Width / 2), CSng(picEval.Height - PicHeight * 0.15 - Math.Abs(minVal) / (maxVal + (Math.Abs(minVal))) * PicHeight * 0.8))
+            If GraphicOptions.OvervShowValues = True Then ChartGraphic.DrawString(Format(SumInc - (SumExpFix + SumExpVar), "0.00") & " " & MainOptions.DefCurr.Name, AxisFont, TextBrush, StartPointX + ColWidth / 2 + Spalt_Size * PicWidth / 2 - (ChartGraphic.MeasureString(Format(SumInc - (SumExpFix + SumExpVar), "0.00") & " " & MainOptions.DefCurr.Name, AxisFont).Width / 2), CSng(picEval.Height - PicHeight * 0.07))
 
             ' The zero line runs at the raised baseline, spanning the four slots.
             ChartGraphic.DrawLine(ShPen, MinHeight * PicWidth, CSng(picEval.Height - PicHeight * 0.1 - Math.Abs(minVal) / (maxVal + Math.Abs(minVal)) * PicHeight * 0.8), CSng(PicWidth - MinHeight * PicWidth), CSng(picEval.Height - PicHeight * 0.1 - Math.Abs(minVal) / (maxVal + Math.Abs(minVal)) * PicHeight * 0.8))
@@ -172,46 +172,46 @@ Partial Public Class frmEvaluation
             ' bottom margin.
             If Shadow = True Then
                 'Zeichne Inc Shadow
-                ChartGraphic.FillRectangle(ShFreibuch, StartPointX + ColWidth / 2 + Shadow_Size, CSng(picEval.Height - PicHeight * 0.1 + Shadow_Size - SumInc / maxVal * PicHeight * 0.8), Spalt_Size * PicWidth, CSng(SumInc / maxVal * PicHeight * 0.8 - Shadow_Size))
+                ChartGraphic.FillRectangle(ShadowBrush, StartPointX + ColWidth / 2 + Shadow_Size, CSng(picEval.Height - PicHeight * 0.1 + Shadow_Size - SumInc / maxVal * PicHeight * 0.8), Spalt_Size * PicWidth, CSng(SumInc / maxVal * PicHeight * 0.8 - Shadow_Size))
             End If
             'Zeichne Inc Diagramm
-            ChartGraphic.FillRectangle(FreiInc, StartPointX + ColWidth / 2, CSng(picEval.Height - PicHeight * 0.1 - SumInc / maxVal * PicHeight * 0.8), Spalt_Size * PicWidth, CSng(SumInc / maxVal * PicHeight * 0.8))
+            ChartGraphic.FillRectangle(BrushInc, StartPointX + ColWidth / 2, CSng(picEval.Height - PicHeight * 0.1 - SumInc / maxVal * PicHeight * 0.8), Spalt_Size * PicWidth, CSng(SumInc / maxVal * PicHeight * 0.8))
 
-            ChartGraphic.DrawString(Scale(0), ichFont, SCF, StartPointX + ColWidth / 2 + Spalt_Size * PicWidth / 2 - (ChartGraphic.MeasureString(Scale(0), ichFont).Width / 2), CSng(picEval.Height - PicHeight * 0.08))
-            If GraphicOptions.OvervShowValues = True Then ChartGraphic.DrawString(Format(SumInc, "0.00") & " " & MainOptions.DefCurr.Name, ichFont, SCF, StartPointX + ColWidth / 2 + Spalt_Size * PicWidth / 2 - (ChartGraphic.MeasureString(Format(SumInc, "0.00") & " " & MainOptions.DefCurr.Name, ichFont).Width / 2), CSng(picEval.Height - PicHeight * 0.15 - SumInc / maxVal * PicHeight * 0.8))
+            ChartGraphic.DrawString(Scale(0), AxisFont, TextBrush, StartPointX + ColWidth / 2 + Spalt_Size * PicWidth / 2 - (ChartGraphic.MeasureString(Scale(0), AxisFont).Width / 2), CSng(picEval.Height - PicHeight * 0.08))
+            If GraphicOptions.OvervShowValues = True Then ChartGraphic.DrawString(Format(SumInc, "0.00") & " " & MainOptions.DefCurr.Name, AxisFont, TextBrush, StartPointX + ColWidth / 2 + Spalt_Size * PicWidth / 2 - (ChartGraphic.MeasureString(Format(SumInc, "0.00") & " " & MainOptions.DefCurr.Name, AxisFont).Width / 2), CSng(picEval.Height - PicHeight * 0.15 - SumInc / maxVal * PicHeight * 0.8))
             StartPointX = StartPointX + Spalt_Size * PicWidth + ColWidth
 
             If Shadow = True Then
                 'Zeichne ExpFix Shadow
-                ChartGraphic.FillRectangle(ShFreibuch, StartPointX + ColWidth / 2 + Shadow_Size, CSng(picEval.Height - PicHeight * 0.1 + Shadow_Size - SumExpFix / maxVal * PicHeight * 0.8), Spalt_Size * PicWidth, CSng(SumExpFix / maxVal * PicHeight * 0.8 - Shadow_Size))
+                ChartGraphic.FillRectangle(ShadowBrush, StartPointX + ColWidth / 2 + Shadow_Size, CSng(picEval.Height - PicHeight * 0.1 + Shadow_Size - SumExpFix / maxVal * PicHeight * 0.8), Spalt_Size * PicWidth, CSng(SumExpFix / maxVal * PicHeight * 0.8 - Shadow_Size))
             End If
             'Zeichne ExpFix Diagramm
-            ChartGraphic.FillRectangle(FreiExpFix, StartPointX + ColWidth / 2, CSng(picEval.Height - PicHeight * 0.1 - SumExpFix / maxVal * PicHeight * 0.8), Spalt_Size * PicWidth, CSng(SumExpFix / maxVal * PicHeight * 0.8))
+            ChartGraphic.FillRectangle(BrushExpFix, StartPointX + ColWidth / 2, CSng(picEval.Height - PicHeight * 0.1 - SumExpFix / maxVal * PicHeight * 0.8), Spalt_Size * PicWidth, CSng(SumExpFix / maxVal * PicHeight * 0.8))
 
-            ChartGraphic.DrawString(Scale(1), ichFont, SCF, StartPointX + ColWidth / 2 + Spalt_Size * PicWidth / 2 - (ChartGraphic.MeasureString(Scale(1), ichFont).Width / 2), CSng(picEval.Height - PicHeight * 0.08))
-            If GraphicOptions.OvervShowValues = True Then ChartGraphic.DrawString(Format(SumExpFix, "0.00") & " " & MainOptions.DefCurr.Name, ichFont, SCF, StartPointX + ColWidth / 2 + Spalt_Size * PicWidth / 2 - (ChartGraphic.MeasureString(Format(SumExpFix, "0.00") & " " & MainOptions.DefCurr.Name, ichFont).Width / 2), CSng(picEval.Height - PicHeight * 0.15 - SumExpFix / maxVal * PicHeight * 0.8))
+            ChartGraphic.DrawString(Scale(1), AxisFont, TextBrush, StartPointX + ColWidth / 2 + Spalt_Size * PicWidth / 2 - (ChartGraphic.MeasureString(Scale(1), AxisFont).Width / 2), CSng(picEval.Height - PicHeight * 0.08))
+            If GraphicOptions.OvervShowValues = True Then ChartGraphic.DrawString(Format(SumExpFix, "0.00") & " " & MainOptions.DefCurr.Name, AxisFont, TextBrush, StartPointX + ColWidth / 2 + Spalt_Size * PicWidth / 2 - (ChartGraphic.MeasureString(Format(SumExpFix, "0.00") & " " & MainOptions.DefCurr.Name, AxisFont).Width / 2), CSng(picEval.Height - PicHeight * 0.15 - SumExpFix / maxVal * PicHeight * 0.8))
             StartPointX = StartPointX + Spalt_Size * PicWidth + ColWidth
 
             If Shadow = True Then
                 'Zeichne ExpVar Shadow
-                ChartGraphic.FillRectangle(ShFreibuch, StartPointX + ColWidth / 2 + Shadow_Size, CSng(picEval.Height - PicHeight * 0.1 + Shadow_Size - SumExpVar / maxVal * PicHeight * 0.8), Spalt_Size * PicWidth, CSng(SumExpVar / maxVal * PicHeight * 0.8 - Shadow_Size))
+                ChartGraphic.FillRectangle(ShadowBrush, StartPointX + ColWidth / 2 + Shadow_Size, CSng(picEval.Height - PicHeight * 0.1 + Shadow_Size - SumExpVar / maxVal * PicHeight * 0.8), Spalt_Size * PicWidth, CSng(SumExpVar / maxVal * PicHeight * 0.8 - Shadow_Size))
             End If
             'Zeichne ExpVar Diagramm
-            ChartGraphic.FillRectangle(FreiExpVar, StartPointX + ColWidth / 2, CSng(picEval.Height - PicHeight * 0.1 - SumExpVar / maxVal * PicHeight * 0.8), Spalt_Size * PicWidth, CSng(SumExpVar / maxVal * PicHeight * 0.8))
+            ChartGraphic.FillRectangle(BrushExpVar, StartPointX + ColWidth / 2, CSng(picEval.Height - PicHeight * 0.1 - SumExpVar / maxVal * PicHeight * 0.8), Spalt_Size * PicWidth, CSng(SumExpVar / maxVal * PicHeight * 0.8))
 
-            ChartGraphic.DrawString(Scale(2), ichFont, SCF, StartPointX + ColWidth / 2 + Spalt_Size * PicWidth / 2 - (ChartGraphic.MeasureString(Scale(2), ichFont).Width / 2), CSng(picEval.Height - PicHeight * 0.08))
-            If GraphicOptions.OvervShowValues = True Then ChartGraphic.DrawString(Format(SumExpVar, "0.00") & " " & MainOptions.DefCurr.Name, ichFont, SCF, StartPointX + ColWidth / 2 + Spalt_Size * PicWidth / 2 - (ChartGraphic.MeasureString(Format(SumExpVar, "0.00") & " " & MainOptions.DefCurr.Name, ichFont).Width / 2), CSng(picEval.Height - PicHeight * 0.15 - SumExpVar / maxVal * PicHeight * 0.8))
+            ChartGraphic.DrawString(Scale(2), AxisFont, TextBrush, StartPointX + ColWidth / 2 + Spalt_Size * PicWidth / 2 - (ChartGraphic.MeasureString(Scale(2), AxisFont).Width / 2), CSng(picEval.Height - PicHeight * 0.08))
+            If GraphicOptions.OvervShowValues = True Then ChartGraphic.DrawString(Format(SumExpVar, "0.00") & " " & MainOptions.DefCurr.Name, AxisFont, TextBrush, StartPointX + ColWidth / 2 + Spalt_Size * PicWidth / 2 - (ChartGraphic.MeasureString(Format(SumExpVar, "0.00") & " " & MainOptions.DefCurr.Name, AxisFont).Width / 2), CSng(picEval.Height - PicHeight * 0.15 - SumExpVar / maxVal * PicHeight * 0.8))
             StartPointX = StartPointX + Spalt_Size * PicWidth + ColWidth
 
             If Shadow = True Then
                 'Zeichne Saldo Shadow
-                ChartGraphic.FillRectangle(ShFreibuch, StartPointX + ColWidth / 2 + Shadow_Size, CSng(picEval.Height - PicHeight * 0.1 + Shadow_Size - (SumInc - (SumExpFix + SumExpVar)) / maxVal * PicHeight * 0.8), Spalt_Size * PicWidth, CSng((SumInc - (SumExpFix + SumExpVar)) / maxVal * PicHeight * 0.8 - Shadow_Size))
+                ChartGraphic.FillRectangle(ShadowBrush, StartPointX + ColWidth / 2 + Shadow_Size, CSng(picEval.Height - PicHeight * 0.1 + Shadow_Size - (SumInc - (SumExpFix + SumExpVar)) / maxVal * PicHeight * 0.8), Spalt_Size * PicWidth, CSng((SumInc - (SumExpFix + SumExpVar)) / maxVal * PicHeight * 0.8 - Shadow_Size))
             End If
             'Zeichne Saldo Diagramm
-            ChartGraphic.FillRectangle(FreiSaldo, StartPointX + ColWidth / 2, CSng(picEval.Height - PicHeight * 0.1 - (SumInc - (SumExpFix + SumExpVar)) / maxVal * PicHeight * 0.8), Spalt_Size * PicWidth, CSng((SumInc - (SumExpFix + SumExpVar)) / maxVal * PicHeight * 0.8))
+            ChartGraphic.FillRectangle(BrushBalance, StartPointX + ColWidth / 2, CSng(picEval.Height - PicHeight * 0.1 - (SumInc - (SumExpFix + SumExpVar)) / maxVal * PicHeight * 0.8), Spalt_Size * PicWidth, CSng((SumInc - (SumExpFix + SumExpVar)) / maxVal * PicHeight * 0.8))
 
-            ChartGraphic.DrawString(Scale(4), ichFont, SCF, StartPointX + ColWidth / 2 + Spalt_Size * PicWidth / 2 - (ChartGraphic.MeasureString(Scale(4), ichFont).Width / 2), CSng(picEval.Height - PicHeight * 0.08))
-            If GraphicOptions.OvervShowValues = True Then ChartGraphic.DrawString(Format(SumInc - (SumExpFix + SumExpVar), "0.00") & " " & MainOptions.DefCurr.Name, ichFont, SCF, StartPointX + ColWidth / 2 + Spalt_Size * PicWidth / 2 - (ChartGraphic.MeasureString(Format(SumInc - (SumExpFix + SumExpVar), "0.00") & " " & MainOptions.DefCurr.Name, ichFont).Width / 2), CSng(picEval.Height - PicHeight * 0.15 - (SumInc - (SumExpFix + SumExpVar)) / maxVal * PicHeight * 0.8))
+            ChartGraphic.DrawString(Scale(4), AxisFont, TextBrush, StartPointX + ColWidth / 2 + Spalt_Size * PicWidth / 2 - (ChartGraphic.MeasureString(Scale(4), AxisFont).Width / 2), CSng(picEval.Height - PicHeight * 0.08))
+            If GraphicOptions.OvervShowValues = True Then ChartGraphic.DrawString(Format(SumInc - (SumExpFix + SumExpVar), "0.00") & " " & MainOptions.DefCurr.Name, AxisFont, TextBrush, StartPointX + ColWidth / 2 + Spalt_Size * PicWidth / 2 - (ChartGraphic.MeasureString(Format(SumInc - (SumExpFix + SumExpVar), "0.00") & " " & MainOptions.DefCurr.Name, AxisFont).Width / 2), CSng(picEval.Height - PicHeight * 0.15 - (SumInc - (SumExpFix + SumExpVar)) / maxVal * PicHeight * 0.8))
             StartPointX = StartPointX + Spalt_Size * PicWidth + ColWidth
 
             ' The base line runs 10% of PicHeight above the bottom, across the four slots.
@@ -221,13 +221,13 @@ Partial Public Class frmEvaluation
         'Speicher freigeben
         ChartGraphic.Dispose()
         ShPen.Dispose()
-        SCF.Dispose()
-        FreiInc.Dispose()
-        FreiExpFix.Dispose()
-        FreiExpVar.Dispose()
-        FreiSaldo.Dispose()
-        ShFreibuch.Dispose()
-        ichFont.Dispose()
+        TextBrush.Dispose()
+        BrushInc.Dispose()
+        BrushExpFix.Dispose()
+        BrushExpVar.Dispose()
+        BrushBalance.Dispose()
+        ShadowBrush.Dispose()
+        AxisFont.Dispose()
 
     End Sub
 
