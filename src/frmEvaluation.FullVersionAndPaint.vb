@@ -22,12 +22,10 @@ Partial Public Class frmEvaluation
 
     'DAS IST DIE SAUBERE LÖSUNG!
     Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
-        ' Draws on every repaint; PaintNew is reset once a requested redraw has been drawn.
+        ' Draws on every repaint, so a requested redraw (PaintNew) is done as well.
         MyBase.OnPaint(e)
         Draw_Chart()
-        If PaintNew Then
-            PaintNew = False ' Set the boolean back to false to represent that it has been drawn while event is set
-        End If
+        PaintNew = False ' Set the boolean back to false to represent that it has been drawn while event is set
     End Sub
 
 End Class
