@@ -207,33 +207,8 @@ Partial Public Class Main
         End If
     End Sub
 
-    ''' <summary>
-    ''' For income the subcategory default is looked up when the list opens, using the selection it
-    ''' holds at that moment. The income subcategory SelectedIndexChanged handler below does
-    ''' nothing.
-    ''' </summary>
     Private Sub cmbIncSubCateg_DropDown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbIncSubCateg.DropDown
         cmbIncSubCateg.ForeColor = Color.Black
-
-        txtIncAmount.Text = ""
-        If MainOptions.SaveDefaultIncExp Then
-            ' The category index is checked for >= 0 here, before it is used as an index below.
-            If Not IsNothing(CategInc) And cmbIncCategory.SelectedIndex >= 0 Then
-                If Not cmbIncCategory.SelectedIndex > UBound(CategInc) Then
-                    If cmbIncSubCateg.SelectedIndex < 0 Then
-                        If CategInc(cmbIncCategory.SelectedIndex).DefVal(0) <> 0 Then
-                            txtIncAmount.Text = Format(CategInc(cmbIncCategory.SelectedIndex).DefVal(0), "0.00")
-                        End If
-                    Else
-                        If Not cmbIncSubCateg.SelectedIndex > UBound(CategInc(cmbIncCategory.SelectedIndex).DefVal) Then
-                            If CategInc(cmbIncCategory.SelectedIndex).DefVal(cmbIncSubCateg.SelectedIndex) <> 0 Then
-                                txtIncAmount.Text = Format(CategInc(cmbIncCategory.SelectedIndex).DefVal(cmbIncSubCateg.SelectedIndex), "0.00")
-                            End If
-                        End If
-                    End If
-                End If
-            End If
-        End If
     End Sub
 
     Private Sub cmbIncSubCateg_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbIncSubCateg.TextChanged
@@ -256,8 +231,31 @@ Partial Public Class Main
         cmbIncSubCateg.ForeColor = Color.Black
     End Sub
 
+    ''' <summary>
+    ''' As for fixed expenses, the income default follows the subcategory choice itself, so it
+    ''' updates as soon as a subcategory is picked.
+    ''' </summary>
     Private Sub cmbIncSubCateg_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbIncSubCateg.SelectedIndexChanged
 
+        txtIncAmount.Text = ""
+        If MainOptions.SaveDefaultIncExp Then
+            ' The category index is checked for >= 0 here, before it is used as an index below.
+            If Not IsNothing(CategInc) And cmbIncCategory.SelectedIndex >= 0 Then
+                If Not cmbIncCategory.SelectedIndex > UBound(CategInc) Then
+                    If cmbIncSubCateg.SelectedIndex < 0 Then
+                        If CategInc(cmbIncCategory.SelectedIndex).DefVal(0) <> 0 Then
+                            txtIncAmount.Text = Format(CategInc(cmbIncCategory.SelectedIndex).DefVal(0), "0.00")
+                        End If
+                    Else
+                        If Not cmbIncSubCateg.SelectedIndex > UBound(CategInc(cmbIncCategory.SelectedIndex).DefVal) Then
+                            If CategInc(cmbIncCategory.SelectedIndex).DefVal(cmbIncSubCateg.SelectedIndex) <> 0 Then
+                                txtIncAmount.Text = Format(CategInc(cmbIncCategory.SelectedIndex).DefVal(cmbIncSubCateg.SelectedIndex), "0.00")
+                            End If
+                        End If
+                    End If
+                End If
+            End If
+        End If
     End Sub
 
     Private Sub cmbIncSubCateg_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cmbIncSubCateg.KeyPress

@@ -294,7 +294,7 @@ Partial Public Class Main
         ' The income box is checked first. If both amount boxes hold text, only the income is
         ' added on this click and the expense text stays for the next one.
         If txtIncAmount.Text <> "" Then
-            If Format(CSng(txtIncAmount.Text), "0.00") <> "0.00" Then
+            If IsNumeric(txtIncAmount.Text) AndAlso Format(CSng(txtIncAmount.Text), "0.00") <> "0.00" Then
                 ' The income layout is saved before the item is added, so the refreshed table
                 ' keeps the user's column widths and sort.
                 MainOptions.ColWidthInc_Categ = dgvIncome.Columns(1).Width / dgvIncome.Width
@@ -329,7 +329,7 @@ Partial Public Class Main
                 btnSave.Enabled = True : btnSave.BackgroundImage = My.Resources.save
             End If
         ElseIf txtExpAmount.Text <> "" Then
-            If Format(CSng(txtExpAmount.Text), "0.00") <> "0.00" Then
+            If IsNumeric(txtExpAmount.Text) AndAlso Format(CSng(txtExpAmount.Text), "0.00") <> "0.00" Then
                 If rdbExpFix.Checked Then
                     MainOptions.ColWidthExpFix_Categ = dgvExpFix.Columns(1).Width / dgvExpFix.Width
                     MainOptions.ColWidthExpFix_SubCateg = dgvExpFix.Columns(2).Width / dgvExpFix.Width

@@ -73,7 +73,7 @@ Partial Public Class Main
             End If
 
             If txtRewBalance.Text <> "" Then
-                If CSng(txtRewBalance.Text) <> 0 And dgvRewPoints.SelectedRows.Count > 0 And Not IsNothing(TableRewPoints) Then
+                If IsNumeric(txtRewBalance.Text) AndAlso CSng(txtRewBalance.Text) <> 0 And dgvRewPoints.SelectedRows.Count > 0 And Not IsNothing(TableRewPoints) Then
 
                     idxRow = dgvRewPoints.SelectedRows(0).Index
 

@@ -235,7 +235,7 @@ Public Class frmItemChange
 
         ' Category, subcategory and date are already written back before this check. An empty or
         ' zero amount keeps the dialog open with those values stored but ItemAmount unchanged.
-        If txtAmount.Text <> "" Then
+        If txtAmount.Text <> "" AndAlso IsNumeric(txtAmount.Text) Then
             ' CSng parses with the current culture's decimal separator.
             If CSng(txtAmount.Text) <> 0 Then
                 ItemAmount = CSng(txtAmount.Text)

@@ -71,7 +71,7 @@ Module mdlCheckFunctions
                 If Ex_Table Then 'verbotenes Zeichen existiert
                     'Zeichen aus der Eingabe löschen
                     Eingabe = Eingabe.Remove(Zag, 1)
-                    SelIndex = SelIndex - 1
+                    If Zag < SelIndex Then SelIndex = SelIndex - 1
                 Else 'kein verbotenes Zeichen vorhanden
                     Zag = Zag + 1
                 End If

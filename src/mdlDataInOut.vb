@@ -1102,6 +1102,7 @@ Module mdlDataInOut
                             newrow = ImportTable.NewRow
                             For i = 0 To UBound(OutputBits)
                                 If OutputBits(i) <> "" Then
+                                    OutputBits(i) = Replace(OutputBits(i), "<semicolon>", ";")
                                     If RemoveLineBreak = False Then
                                         OutputBits(i) = Replace(OutputBits(i), "<br>", vbCrLf)
                                     Else
@@ -1174,6 +1175,8 @@ Module mdlDataInOut
                                     OutputBit = Replace(OutputBit, ",", "<comma>")
                                 ElseIf IsNumeric(OutputBit) = False And Delim = vbTab Then
                                     OutputBit = Replace(OutputBit, vbTab, "<tab>")
+                                ElseIf IsNumeric(OutputBit) = False And Delim = ";" Then
+                                    OutputBit = Replace(OutputBit, ";", "<semicolon>")
                                 End If
                                 OutputLine = OutputLine + OutputBit + Delim
                             Next
@@ -1187,6 +1190,8 @@ Module mdlDataInOut
                             OutputBit = Replace(OutputBit, ",", "<comma>")
                         ElseIf IsNumeric(OutputBit) = False And Delim = vbTab Then
                             OutputBit = Replace(OutputBit, vbTab, "<tab>")
+                        ElseIf IsNumeric(OutputBit) = False And Delim = ";" Then
+                            OutputBit = Replace(OutputBit, ";", "<semicolon>")
                         End If
                         OutputLine += OutputBit
                         Streamwriter.WriteLine(OutputLine)

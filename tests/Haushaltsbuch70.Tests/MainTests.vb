@@ -43,6 +43,17 @@ Public Class MainTests
         Assert.Equal(Amount(460.5), f.lblSumExpAmount.Text)
         Assert.Equal(Amount(1039.5), f.lblSumTotalAmount.Text)
         Assert.True(f.btnSave.Enabled)
+
+        ' The stored default of the income sub category that is picked is filled in.
+        CategInc(0).SubCateg = {"Bonus", "Wage", "break"}
+        CategInc(0).DefVal = {0, 0, 0}
+        f.cmbIncCategory.SelectedIndex = -1
+        f.cmbIncCategory.SelectedIndex = 0
+        f.cmbIncSubCateg.SelectedIndex = 1
+        AddEntry(f, "Income", "250")
+        f.cmbIncSubCateg.SelectedIndex = 0
+        f.cmbIncSubCateg.SelectedIndex = 1
+        Assert.Equal(Amount(250), f.txtIncAmount.Text)
         f.Close()
     End Sub
 
@@ -58,6 +69,10 @@ Public Class MainTests
         Click(f.btnAddIncExp)
         AddEntry(f, "Income", "0")
         AddEntry(f, "ExpVar", "")
+        Dim separator As String = Globalization.NumberFormatInfo.CurrentInfo.NumberDecimalSeparator
+        AddEntry(f, "Income", separator)
+        f.txtIncAmount.Text = ""
+        AddEntry(f, "ExpVar", separator)
         Assert.Equal(0, f.dgvIncome.Rows.Count)
         Assert.Equal(0, f.dgvExpVar.Rows.Count)
         Assert.False(f.btnSave.Enabled)
@@ -70,6 +85,8 @@ Public Class MainTests
         Dim f As Main = StartMain()
         AddEntry(f, "Income", "100")
         OnDialog(Of frmItemChange)(Sub(d)
+                                       d.txtAmount.Text = Globalization.NumberFormatInfo.CurrentInfo.NumberDecimalSeparator
+                                       Click(d.btnOK)
                                        d.txtAmount.Text = "250"
                                        Click(d.btnOK)
                                    End Sub)
@@ -222,6 +239,9 @@ Public Class MainTests
         Pump()
         Assert.Equal(1, f.dgvRewPoints.Rows.Count)
         f.dgvRewPoints.Rows(0).Selected = True
+        f.txtRewBalance.Text = Globalization.NumberFormatInfo.CurrentInfo.NumberDecimalSeparator
+        GetType(Main).GetMethod("txtRewBalance_KeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
+            .Invoke(f, {f.txtRewBalance, New KeyPressEventArgs(ChrW(13))})
         f.txtRewBalance.Text = "2500"
         GetType(Main).GetMethod("txtRewBalance_KeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
             .Invoke(f, {f.txtRewBalance, New KeyPressEventArgs(ChrW(13))})

@@ -157,6 +157,8 @@ Public Class OptionsTests
         f = StartMain()
         Assert.NotNull(refused())
         Assert.True(f.Visible)
+        OnDialog(Of frmImport)(Sub(d) Click(d.btnCancel))
+        Click(f.btnImport)
         f.Close()
         Pump()
 

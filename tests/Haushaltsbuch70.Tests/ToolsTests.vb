@@ -115,6 +115,35 @@ Public Class ToolsTests
         Assert.Equal(1, TableIncome.Rows.Count)
         Assert.Equal(2, TableExpVar.Rows.Count)
         Assert.True(File.Exists(Path.Combine(old, "HBDaten", "DataIncome_AlreadyImp.csv")))
+
+        ' A comma separated file whose text holds a semicolon is kept through a new start.
+        Dim csv As String = Path.Combine(old, "income.csv")
+        File.WriteAllText(csv, "Category,Sub category,Date,Amount,Currency" & vbCrLf & "Gift;Birthday,Aunt," & day & ",40,USD" & vbCrLf)
+        OnDialog(Of frmImport)(Sub(d)
+                                   d.rdbImport.Checked = True
+                                   d.txtImport.Text = csv
+                                   OnDialog(Of frmImportConfirm)(Sub(c) Click(c.btnOK))
+                                   Click(d.btnImport)
+                               End Sub)
+        Click(f.btnImport)
+        f.Close()
+        Pump()
+        Dim readError As Func(Of String) = AnswerMsgBox("OK")
+        f = StartMain()
+        Assert.Null(readError())
+        Assert.Equal(2, TableIncome.Rows.Count)
+        Assert.Equal("Gift;Birthday", TableIncome.Rows(1)(1))
+        ' Its edit window opens; the semicolon is removed from the category box there.
+        For Each row As DataGridViewRow In f.dgvIncome.Rows
+            row.Selected = CStr(row.Cells(1).Value) = "Gift;Birthday"
+        Next
+        Dim shownCategory As String = Nothing
+        OnDialog(Of frmItemChange)(Sub(d)
+                                       shownCategory = d.cmbCateg.Text
+                                       Click(d.btnOK)
+                                   End Sub)
+        Click(f.btnIncEdit)
+        Assert.Equal("GiftBirthday", shownCategory)
         f.Close()
     End Sub
 
